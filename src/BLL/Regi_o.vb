@@ -1,0 +1,15 @@
+Namespace BLL
+Public Class Região
+    Dim DAORegião As New Global.Pedidos.DAO.Região
+    Public Function ConsultarRegiãoPorCódigo(CódigoDaRegião As Double) As Object
+        Return DAORegião.consultarRegiãoPorCódigo(CódigoDaRegião)
+    End Function
+
+    ''' <summary>
+    ''' Both region lookups take a Double and return Object for callers to cast.
+    ''' </summary>
+    Public Function ConsultarRegiãoPorDescrição(DescriçãoDaRegião As Double) As Object
+        Return DAORegião.consultarRegiãoPorDescricao(DescriçãoDaRegião)
+    End Function
+End Class
+End Namespace

@@ -1,0 +1,57 @@
+Partial Class frmTelaPedidos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PrintDocument As Printing.PrintDocument
+    Friend WithEvents Label13 As Label
+    Friend WithEvents cbxSelecionaEmpresa As ComboBox
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents cboxValorTB1 As ComboBox
+    Friend WithEvents ComboTipoPedido As ComboBox
+    Friend WithEvents cmdImprimirA4 As Button
+    Friend WithEvents cmdImprimirCupom As Button
+    Friend WithEvents Label20 As Label
+    Friend WithEvents lblDescontoTB1 As Label
+    Friend WithEvents ErrorProvider1 As ErrorProvider
+    Friend WithEvents ImprimeCupomDialog As PrintDialog
+    Friend WithEvents ImprimeCupom As Printing.PrintDocument
+    Friend WithEvents txtComissaoVendedor As TextBox
+    Friend WithEvents Label19 As Label
+    Friend WithEvents cboxRepresentante As ComboBox
+    Friend WithEvents txtComissaoRepresentante As TextBox
+    Friend WithEvents Label21 As Label
+    Friend WithEvents Label22 As Label
+    Friend WithEvents ImprimeCupomA4 As Printing.PrintDocument
+    Friend WithEvents ImprimeCupomA4Dialog As PrintDialog
+    Friend WithEvents gbSituação_TB1 As GroupBox
+    Friend WithEvents radioNão_Aprovado_TB1 As RadioButton
+    Friend WithEvents radioAtualizado_TB1 As RadioButton
+    Friend WithEvents radioAprovado_TB1 As RadioButton
+    Friend WithEvents radioEm_Aberto_TB1 As RadioButton
+    Friend WithEvents lblProcuraProdutos As Label
+    Friend WithEvents Label50 As Label
+    Friend WithEvents lblProcuraCLientes As Label
+    Friend WithEvents Label51 As Label
+    Friend WithEvents lblProcuraTransportadora As Label
+    Friend WithEvents Label53 As Label
+    Friend WithEvents lblCaixa As Label
+    Friend WithEvents Label72 As Label
+    Friend WithEvents Label71 As Label
+    Friend WithEvents Label70 As Label
+    Friend WithEvents txtTESTE As ComboBox
+    Friend WithEvents Label73 As Label
+    Friend WithEvents Label68 As Label
+    Friend WithEvents DataEntrega As DateTimePicker
+    Friend WithEvents DataPedido As DateTimePicker
+    Friend WithEvents Label77 As Label
+    Friend WithEvents ComboStatus1 As ComboBox
+    Friend WithEvents LimparTransporte1 As Label
+    Friend WithEvents LimparCondições1 As Label
+    Friend WithEvents Label78 As Label
+    Friend WithEvents cboxTabelaTB1 As ComboBox
+    Friend WithEvents Label79 As Label
+    Friend WithEvents TxtDescrição2 As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents CheckBoxDataEntrega As CheckBox
+    Friend WithEvents LblClassificação As Label
+    Friend WithEvents BtnColetor As Button
+End Class
