@@ -135,7 +135,7 @@ Public Class FrmSelecionaFrete
                         Case "RODOMAX"
                             frmTelaPedidos.cboxTransporteTB1.Text = "RODOMAXLOG ARMAZENAGEM E LOGISTICA LTDA"
                     End Select
-                    log(String.Format(Now & " - Frete incluido no pedido: " & frmTelaPedidos.txtPedNumTB1.Text & " Vr: " & DataGridViewSelecionarFrete.Rows(i.index).Cells("frete").Value & " " & DataGridViewSelecionarFrete.Rows(i.index).Cells("Transportadora").Value.ToString.ToUpper & " usuario: " & NomeDoUsuário.ToUpper), App_Path() & "LogPedidos.dat")
+                    MeuLog.log(String.Format(Now & " - Frete incluido no pedido: " & frmTelaPedidos.txtPedNumTB1.Text & " Vr: " & DataGridViewSelecionarFrete.Rows(i.index).Cells("frete").Value & " " & DataGridViewSelecionarFrete.Rows(i.index).Cells("Transportadora").Value.ToString.ToUpper & " usuario: " & NomeDoUsuário.ToUpper), App_Path() & "LogPedidos.dat")
                     frmTelaPedidos.Refresh()
                     MsgBox("Valor do frete incluido no pedido.", MsgBoxStyle.Information)
                     Me.Close()

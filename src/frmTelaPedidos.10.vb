@@ -74,13 +74,13 @@ Partial Public Class frmTelaPedidos
                     End Try
                 Else
                     MsgBox("Erro Verificando Último Pedido em Status. " & Err.Description, MsgBoxStyle.Critical)
-                    log(String.Format(Now & " - Erro Verificando Último Pedido em Status. : " & Err.Description), App_Path() & "LogPedidos.dat")
+                    MeuLog.log(String.Format(Now & " - Erro Verificando Último Pedido em Status. : " & Err.Description), App_Path() & "LogPedidos.dat")
                 End If
             Catch ex As Exception
                 MsgBox("Erro Verificando Último Pedido em Status: " & ex.Message(), MsgBoxStyle.Information)
-                log(String.Format(Now & " - Erro Verificando Último Pedido em Status. : " & Err.Description), App_Path() & "LogPedidos.dat")
+                MeuLog.log(String.Format(Now & " - Erro Verificando Último Pedido em Status. : " & Err.Description), App_Path() & "LogPedidos.dat")
             End Try
-            log(String.Format(Now & " - Pedido Gerado(Status): " & UltimoPedido1 & " " & Sql), App_Path() & "LogPedidos.dat")
+            MeuLog.log(String.Format(Now & " - Pedido Gerado(Status): " & UltimoPedido1 & " " & Sql), App_Path() & "LogPedidos.dat")
         Else
             UltimoPedido1 = Val(txtPedNumTB1.Text)
         End If
@@ -272,7 +272,7 @@ Partial Public Class frmTelaPedidos
                     cmd.Parameters.AddWithValue("?", valor)
                 Next
                 cmd.ExecuteNonQuery()
-                log(String.Format(Now & " - Pedido alterado: " & UltimoPedido1 & " PC: " & System.Environment.MachineName() & " Usuário: " & CódigoDoUsuário & " " & MySql), App_Path() & "LogPedidos.dat")
+                MeuLog.log(String.Format(Now & " - Pedido alterado: " & UltimoPedido1 & " PC: " & System.Environment.MachineName() & " Usuário: " & CódigoDoUsuário & " " & MySql), App_Path() & "LogPedidos.dat")
             Catch ex As Exception
                 MsgBox("Erro Gravando Item do Pedido: " & MyUltimoItemLanc & " " & Err.Description)
             End Try
@@ -396,9 +396,9 @@ Partial Public Class frmTelaPedidos
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox("Erro Gravando Header do Pedido1. " & Err.Description)
-            log(String.Format(Now & " - Erro Gravando Header do Pedido1: " & UltimoPedido1 & " Erro: " & Err.Description & " " & Sql), App_Path() & "LogPedidos.dat")
+            MeuLog.log(String.Format(Now & " - Erro Gravando Header do Pedido1: " & UltimoPedido1 & " Erro: " & Err.Description & " " & Sql), App_Path() & "LogPedidos.dat")
         End Try
-        log(String.Format(Now & " - Pedido Gravado: " & UltimoPedido1 & " " & MySql), App_Path() & "LogPedidos.dat")
+        MeuLog.log(String.Format(Now & " - Pedido Gravado: " & UltimoPedido1 & " " & MySql), App_Path() & "LogPedidos.dat")
         Conexao.Close()
         Conexao.Open()
         txtPedNumTB1.Text = UltimoPedido1

@@ -53,7 +53,7 @@ Namespace DAO
         ''' codigo and descricao are read without NULL checks.
         ''' </summary>
         Private Function AtualizaCampos()
-            Dim Regiao As New Pedidos.Model.Região
+            Dim Regiao As New Global.Pedidos.Model.Região
             Regiao.codigo = MyDR.Item("codigo")
             Regiao.Descricao = MyDR.Item("descricao")
             Return Regiao

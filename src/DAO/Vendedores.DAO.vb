@@ -51,7 +51,7 @@ Namespace DAO
         ''' Only código and nome are copied, without NULL checks. Call only after a successful Read.
         ''' </summary>
         Private Function AtualizaCampos()
-            Dim Vendedores As New Pedidos.Model.Vendedores
+            Dim Vendedores As New Global.Pedidos.Model.Vendedores
             Vendedores.Código = MyDR.Item("código")
             Vendedores.Nome = MyDR.Item("nome")
 
