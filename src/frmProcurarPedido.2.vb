@@ -5,11 +5,10 @@ Partial Public Class frmProcurarPedido
 
     Dim cliente As Model.Clientes
     Dim filtroPedidos As String
-    Private Property Pedidos As List(Of Model.Pedidos)
 
 #Region "Designer"
 
-    Private Sub frmProcurarPedido_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs)
+    Private Sub frmProcurarPedido_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim bad As New Rectangle(0, 0, Me.Width, Me.Height)
         ' Fills the whole form from top to bottom with the gradient.
         Dim gb As Brush = New System.Drawing.Drawing2D.LinearGradientBrush(bad,

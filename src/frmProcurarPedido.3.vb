@@ -3,9 +3,9 @@ Imports System.Windows.Forms
 Partial Public Class frmProcurarPedido
     Inherits System.Windows.Forms.Form
 
-    Dim Opedidos As BLL.Pedidos
+    Dim Opedidos As New BLL.Pedidos
     Private ListadePedidos As List(Of Model.Pedidos)
-    Dim OProdutos As BLL.Produtos
+    Dim OProdutos As New BLL.Produtos
     Dim Produtos As Model.Produtos
 
     ''' <summary>
@@ -14,7 +14,7 @@ Partial Public Class frmProcurarPedido
     ''' </summary>
     Private Sub CarregaDataGridviewPedido()
 
-        DataGridProcuraPed.DataSource = ""
+        DataGridProcuraPed.DataSource = Nothing
         da = New OleDbDataAdapter(Sql, Conexao)
         ds = New DataSet()
         da.Fill(ds, "Pedido")
@@ -39,32 +39,32 @@ Partial Public Class frmProcurarPedido
             DataGridProcuraPed.Columns("número").Width = 70
             Exit Sub
         End If
-        DataGridProcuraPed.Columns("pedido").Width = 70
-        DataGridProcuraPed.Columns("cliente").Width = 300
-        DataGridProcuraPed.Columns("código").Width = 50
+        DataGridProcuraPed.Columns("Pedido").Width = 70
+        DataGridProcuraPed.Columns("Cliente").Width = 300
+        DataGridProcuraPed.Columns("Código").Width = 50
         DataGridProcuraPed.Columns("Vendedor").Width = 80
-        DataGridProcuraPed.Columns("VALOR").Width = 120
-        DataGridProcuraPed.Columns("VALOR").DefaultCellStyle.Alignment =
+        DataGridProcuraPed.Columns("Valor").Width = 120
+        DataGridProcuraPed.Columns("Valor").DefaultCellStyle.Alignment =
         DataGridViewContentAlignment.MiddleRight
         DataGridProcuraPed.Columns("Data").Width = 70
         DataGridProcuraPed.Columns("Pedido Cliente").Width = 80
         DataGridProcuraPed.Columns("Pedido Cliente").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DataGridProcuraPed.Columns("NFe").Width = 60
-        ' The two layouts expect different column sets from the query. Under "N", "STatus",
+        ' The two layouts expect different column sets from the query. Under "N", "status",
         ' "DataRecebida" and "Obs" must exist, and the else branch expects "Transporte",
         ' "Rastreio", "Atraso", "faltas" and "Pendências".
         If UCase(Fu_le_Meuini("Pedido", "Status", 3)) = "N" Then
             DataGridProcuraPed.Columns("ST").Width = 30
-            DataGridProcuraPed.Columns("STatus").Width = 100
+            DataGridProcuraPed.Columns("status").Width = 100
             DataGridProcuraPed.Columns("DataRecebida").Width = 80
             DataGridProcuraPed.Columns("Obs").Width = 250
         Else
             DataGridProcuraPed.Columns("Transporte").Width = 300
-            DataGridProcuraPed.Columns("Tipo").Width = 80
+            DataGridProcuraPed.Columns("tipo").Width = 80
             DataGridProcuraPed.Columns("ST").Width = 0
-            DataGridProcuraPed.Columns("Status").Width = 100
+            DataGridProcuraPed.Columns("status").Width = 100
             DataGridProcuraPed.Columns("Rastreio").Width = 80
-            DataGridProcuraPed.Columns("Volume").Width = 50
+            DataGridProcuraPed.Columns("volume").Width = 50
             DataGridProcuraPed.Columns("Peso Total").Width = 50
             DataGridProcuraPed.Columns("Peso Total").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             DataGridProcuraPed.Columns("Volume Total").Width = 50
@@ -252,7 +252,7 @@ Partial Public Class frmProcurarPedido
     ''' </summary>
     Public Sub GridOrçamento()
 
-        DataGridProcuraPed.DataSource = ""
+        DataGridProcuraPed.DataSource = Nothing
         da = New OleDbDataAdapter(Sql, Conexao)
         ds = New DataSet()
         da.Fill(ds, "Orçamentos")

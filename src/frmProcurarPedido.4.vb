@@ -5,9 +5,9 @@ Imports System.Threading
 Partial Public Class frmProcurarPedido
     Inherits System.Windows.Forms.Form
 
-    Dim oEmpresas As BLL.Empresa
+    Dim oEmpresas As New BLL.Empresa
     Dim empresas As Model.Empresa
-    Dim oCliente As BLL.Clientes
+    Dim oCliente As New BLL.Clientes
 
     Private Sub BtEnviarEmail_Click(sender As Object, e As EventArgs) Handles BtEnviarEmail.Click
         'rotina de envio de email com o status do pedido
@@ -69,7 +69,7 @@ Partial Public Class frmProcurarPedido
         End If
 
     End Sub
-    Private Sub DataGridProcuraPed_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub DataGridProcuraPed_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridProcuraPed.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' Enter in the order grid acts as a click on the confirm button.
             cmdConfirmaPedido.PerformClick()
@@ -183,7 +183,7 @@ Partial Public Class frmProcurarPedido
 
     End Sub
 
-    Private Sub DataGridProcuraPed_Click(sender As Object, e As EventArgs)
+    Private Sub DataGridProcuraPed_Click(sender As Object, e As EventArgs) Handles DataGridProcuraPed.Click
         'verifica se existe pedidos no grid 
         If DataGridProcuraPed.Rows.Count = 0 Then
             MsgBox("Nenhum pedido selecionado.", MsgBoxStyle.Information)
@@ -279,9 +279,9 @@ Partial Public Class frmProcurarPedido
         dgvProdutos.Columns("Qte").Width = 50
         dgvProdutos.Columns("Qte").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         dgvProdutos.Columns("Qte").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
-        dgvProdutos.Columns("valor").Width = 60
-        dgvProdutos.Columns("valor").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        dgvProdutos.Columns("valor").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
+        dgvProdutos.Columns("Valor").Width = 60
+        dgvProdutos.Columns("Valor").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        dgvProdutos.Columns("Valor").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
         dgvProdutos.Columns("Desconto").Width = 60
         dgvProdutos.Columns("Desconto").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         dgvProdutos.Columns("Desconto").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -358,9 +358,9 @@ Partial Public Class frmProcurarPedido
         dgvProdutos.Columns("Qte").Width = 50
         dgvProdutos.Columns("Qte").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         dgvProdutos.Columns("Qte").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
-        dgvProdutos.Columns("valor").Width = 60
-        dgvProdutos.Columns("valor").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        dgvProdutos.Columns("valor").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
+        dgvProdutos.Columns("Valor").Width = 60
+        dgvProdutos.Columns("Valor").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        dgvProdutos.Columns("Valor").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
         dgvProdutos.Columns("Desconto").Width = 60
         dgvProdutos.Columns("Desconto").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         dgvProdutos.Columns("Desconto").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter

@@ -7,8 +7,8 @@ Partial Public Class frmProcurarPedido
     ''' This holds the order number reported after grouping.
     ''' </summary>
     Dim UltimoPedido As Double
-    Public ListaDePedidosSelecionados As List(Of String)
-    Public ListaDePedidosAgrupados As List(Of String)
+    Public ListaDePedidosSelecionados As New List(Of String)
+    Public ListaDePedidosAgrupados As New List(Of String)
     Private Sub AlterarStatusDoPedidoToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles AlterarStatusDoPedidoToolStripMenuItem.Click
         If DataGridProcuraPed.RowCount = 0 Then
             MsgBox("Selecionar registros.", MsgBoxStyle.Critical)

@@ -2,10 +2,9 @@ Imports Excel = Microsoft.Office.Interop.Excel
 Partial Public Class frmProcurarPedido
     Inherits System.Windows.Forms.Form
 
-    Private oEndereço As BLL.Endereços
+    Private oEndereço As New BLL.Endereços
     Private Endereço As Model.Endereços
-    Private oStatusPedido As BLL.StatusPedido
-    Private Property Pedidos As List(Of Model.Pedidos)
+    Private oStatusPedido As New BLL.StatusPedido
 
     Private Sub ExportarParaExcelAnaliticoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExportarParaExcelAnaliticoToolStripMenuItem.Click
         If DataGridProcuraPed.SelectedRows.Count = 0 Then

@@ -56,7 +56,7 @@ Partial Public Class frmProcurarPedido
         End Set
     End Property
 
-    Private Sub frmProcurarPedido_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frmProcurarPedido_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         'Deleta Pedido
         If radioPedidos.Checked = True Then
             If e.KeyCode = Keys.Delete Then
@@ -101,7 +101,7 @@ Partial Public Class frmProcurarPedido
         End If
     End Sub
 
-    Private Sub ProcurarPedido_Load(sender As Object, e As EventArgs)
+    Private Sub ProcurarPedido_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         cboxFiltroClass.Items.Add("")
         cboxFiltroClass.Items.Add("Pedido")
         cboxFiltroClass.Items.Add("Nome Cliente")

@@ -4,23 +4,35 @@ Imports Mono.Data.Sqlite
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Each test works on fresh copies of the databases that the build makes beside Pedidos.exe, and
-''' points the program's connection strings at them.
+''' Each test starts from the databases and estoque.ini that the build puts beside Pedidos.exe.
 ''' </summary>
 Friend Module Banco
 
-    Friend Pasta As String
+    Private Originais As String
 
+    ''' <summary>
+    ''' Puts the files back as the build made them (kept aside at the first call) and points the
+    ''' connection strings at them as the program does.
+    ''' </summary>
     Friend Sub Preparar()
-        Pasta = Path.Combine(Path.GetTempPath(), "pedidos-testes-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Pasta)
-        For Each nome In {"garmevio", "empresa", "log", "wped01"}
-            File.Copy(App_Path() & nome & ".mdb", Path.Combine(Pasta, nome & ".mdb"))
+        Dim arquivos = {"garmevio.mdb", "empresa.mdb", "log.mdb", "wped01.mdb", "estoque.ini"}
+        If Originais Is Nothing Then
+            Originais = Path.Combine(Path.GetTempPath(), "pedidos-testes-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(Originais)
+            For Each nome In arquivos
+                File.Copy(App_Path() & nome, Path.Combine(Originais, nome))
+            Next
+        End If
+        ' A new file, not one written over: a connection still open keeps the old one.
+        For Each nome In arquivos
+            File.Delete(App_Path() & nome)
+            File.Copy(Path.Combine(Originais, nome), App_Path() & nome)
         Next
-        ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Path.Combine(Pasta, "garmevio.mdb")
-        ConnectionStringEmpresa = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Path.Combine(Pasta, "empresa.mdb")
-        ConnectionStringLog = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Path.Combine(Pasta, "log.mdb")
-        ConnectionStringWped = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Path.Combine(Pasta, "wped01.mdb")
+        ArquivoIni = App_Path() & "estoque.ini"
+        ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "garmevio.mdb"
+        ConnectionStringEmpresa = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "empresa.mdb"
+        ConnectionStringLog = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "log.mdb"
+        ConnectionStringWped = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "wped01.mdb"
     End Sub
 
     ''' <summary>Writes test rows straight into a database file (garmevio unless named).</summary>
@@ -29,7 +41,7 @@ Friend Module Banco
     End Sub
 
     Friend Sub GravarEm(banco As String, sql As String, ParamArray valores() As Object)
-        Using conexão As New SqliteConnection("Data Source=" & Path.Combine(Pasta, banco & ".mdb"))
+        Using conexão As New SqliteConnection("Data Source=" & App_Path() & banco & ".mdb")
             conexão.Open()
             Using comando As New SqliteCommand(sql, conexão)
                 For Each valor In valores

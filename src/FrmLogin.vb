@@ -1,0 +1,3 @@
+Public Class FrmLogin
+
+End Class

@@ -1,0 +1,37 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' Opens the program's screens as its start does, on the databases as the build made them, and
+''' answers the message boxes they show (Mono's MessageBoxForm), keeping their texts.
+''' </summary>
+Friend Module Telas
+
+    Friend ReadOnly Mensagens As New List(Of String)
+    Friend Resposta As DialogResult = DialogResult.Yes
+    Private WithEvents Relógio As New Timer With {.Interval = 100}
+
+    Friend Function AbrirTelaPedidos(Optional empresa As String = "1") As frmTelaPedidos
+        Banco.Preparar()
+        SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", empresa)
+        Mensagens.Clear()
+        Resposta = DialogResult.Yes
+        Relógio.Start()
+        Global.Pedidos.My.MyProject.Forms.frmTelaPedidos = Nothing
+        Dim tela = Global.Pedidos.My.MyProject.Forms.frmTelaPedidos
+        tela.Show()
+        Application.DoEvents()
+        ' Load takes the test host's own first argument as an order number to open.
+        Mensagens.Remove("Pedido não encontrado.")
+        Return tela
+    End Function
+
+    Private Sub Relógio_Tick(sender As Object, e As EventArgs) Handles Relógio.Tick
+        For Each caixa In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+            Mensagens.Add(CStr(caixa.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(caixa)))
+            caixa.DialogResult = Resposta
+            caixa.Close()
+        Next
+    End Sub
+
+End Module
