@@ -171,8 +171,16 @@ Public Class FrmEditarStatus
         End If
     End Sub
 
+    ''' <summary>
+    ''' Brings the status of the row into the boxes. The code box is disabled, which marks the
+    ''' edit of an existing code: Salvar then changes its text. The text goes in before the code,
+    ''' so the description check finds it under its own code.
+    ''' </summary>
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
-
+        If e.RowIndex < 0 Then Exit Sub
+        txtCodigo.Enabled = False
+        txtStatus.Text = DataGridView1.Rows(e.RowIndex).Cells("status").Value & ""
+        txtCodigo.Text = DataGridView1.Rows(e.RowIndex).Cells("codigo").Value & ""
     End Sub
 
     Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick

@@ -114,7 +114,6 @@ Public Class FrmSelecionaFrete
                     ' This blocks the UI thread for 3 seconds before the order screen reloads its
                     ' lines.
                     System.Threading.Thread.Sleep(3000)
-                    frmTelaPedidos.AdicionaProdWped01_TB1()
                     frmTelaPedidos.AtualizaTela_TB1()
                     frmTelaPedidos.TxtPesoBruto.Text = txtPeso.Text
                     frmTelaPedidos.TxtVolumes.Text = txtVolume.Text

@@ -8,25 +8,19 @@ Imports Mono.Data.Sqlite
 ''' </summary>
 Friend Module Banco
 
-    Private Originais As String
-
     ''' <summary>
-    ''' Puts the files back as the build made them (kept aside at the first call) and points the
-    ''' connection strings at them as the program does.
+    ''' Puts back beside Pedidos.exe the databases and estoque.ini as the build made them (the copies
+    ''' in originais\), and points the connection strings at them as the program does.
     ''' </summary>
     Friend Sub Preparar()
-        Dim arquivos = {"garmevio.mdb", "empresa.mdb", "log.mdb", "wped01.mdb", "estoque.ini"}
-        If Originais Is Nothing Then
-            Originais = Path.Combine(Path.GetTempPath(), "pedidos-testes-" & Guid.NewGuid().ToString("N"))
-            Directory.CreateDirectory(Originais)
-            For Each nome In arquivos
-                File.Copy(App_Path() & nome, Path.Combine(Originais, nome))
-            Next
-        End If
+        ' A connection a test left open would go on writing to the old file.
+        For Each conexão In {Conexao, ConexaoWped, ConexaoGarmevio, ConexaoEmpresa, ConexaoLog}
+            conexão.Close()
+        Next
         ' A new file, not one written over: a connection still open keeps the old one.
-        For Each nome In arquivos
+        For Each nome In {"garmevio.mdb", "empresa.mdb", "log.mdb", "wped01.mdb", "estoque.ini"}
             File.Delete(App_Path() & nome)
-            File.Copy(Path.Combine(Originais, nome), App_Path() & nome)
+            File.Copy(App_Path() & "originais\" & nome, App_Path() & nome)
         Next
         ArquivoIni = App_Path() & "estoque.ini"
         ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & App_Path() & "garmevio.mdb"

@@ -23,6 +23,7 @@ Friend Module Telas
         Application.DoEvents()
         ' Load takes the test host's own first argument as an order number to open.
         Mensagens.Remove("Pedido não encontrado.")
+        tela.txtPedNumTB1.Text = ""
         Return tela
     End Function
 
