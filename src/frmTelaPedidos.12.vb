@@ -15,7 +15,7 @@ Partial Public Class frmTelaPedidos
         Dim wsCód_Produto As String
         Dim wsCliente As String = ""
 
-        Dim ArqEntrada As String = "c:\acbrmonitorplus\ent.txt"
+        Dim ArqEntrada As String = Fu_le_Meuini("Pedido", "PathAcBrMonitorPlus", 200).Trim & "\ent.txt"
         ListadePedidos = Opedidos.ConsultarPedido(txtPedNumTB1.Text)
 
         If ListadePedidos Is Nothing Then
@@ -297,9 +297,9 @@ Partial Public Class frmTelaPedidos
             .Text = ""
         End With
 
-        strNomeImpresora = "\\micro3\MP-4200 TH"
+        strNomeImpresora = Fu_le_Meuini("Pedido", "ImpressoraCupom", 100).Trim
 
-        pd.PrinterSettings.PrinterName = strNomeImpresora
+        If strNomeImpresora <> "" Then pd.PrinterSettings.PrinterName = strNomeImpresora
         pd.Print()
     End Sub
 

@@ -293,6 +293,12 @@ Partial Public Class frmTelaPedidos
             e.HasMorePages = True
         Else
             e.HasMorePages = False
+            ' The last page ends with the total of the printed items (TCompra, cleared by ImprimindoCupomPedido).
+            PosicaoDaLinha += 12
+            e.Graphics.DrawString(strLinha, fontNormal, Brushes.Black, 144, PosicaoDaLinha, fmt)
+            PosicaoDaLinha += 12
+            e.Graphics.DrawString("Total", fontPegaPrecoGaram, Brushes.Black, leftMargin - 95, PosicaoDaLinha, New StringFormat)
+            e.Graphics.DrawString(VB6.Format(TCompra, "###,##0.00"), fontPegaPrecoGaram, Brushes.Black, 245, PosicaoDaLinha, Direita)
         End If
     End Sub
     Private Sub End_Print(ByVal sender As Object, ByVal byvale As PrintEventArgs)

@@ -518,6 +518,7 @@ Partial Public Class frmTelaPedidos
             ImprimeCupomDialog.Document = ImprimeCupom
             If ImprimeCupomDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
         End If
+        TCompra = 0
         Try
             ImprimeCupom.Print()
         Catch ex As Exception

@@ -13,6 +13,8 @@ Friend Module Telas
 
     Friend Function AbrirTelaPedidos(Optional empresa As String = "1") As frmTelaPedidos
         Banco.Preparar()
+        ' The screen's work file is named to the second: one left by an earlier test would be taken up.
+        If IO.Directory.Exists(App_Path() & "tmp") Then IO.Directory.Delete(App_Path() & "tmp", True)
         SaveSetting("Garmevio", "Empresa", "CódigoDaEmpresa", empresa)
         Mensagens.Clear()
         Resposta = DialogResult.Yes
