@@ -867,7 +867,7 @@ Friend Class CodigosUtilitarios
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         Try
             If MyDR.Read Then
-                frmTelaPedidos.cboxTransporteTB1.SelectedValue = Val(MyDR("CodTransp"))
+                frmTelaPedidos.cboxTransporteTB1.SelectedValue = MyDR("CodTransp")
                 CliTransp = MyDR("CodTransp")
             Else
                 ' A customer without a carrier empties CliTransp, but the combo keeps its current

@@ -955,7 +955,7 @@ Partial Public Class frmTelaPedidos
         Me.lblTotalPedido.ForeColor = System.Drawing.Color.Red
         Me.lblTotalPedido.Location = New System.Drawing.Point(48, 22)
         Me.lblTotalPedido.Name = "lblTotalPedido"
-        Me.lblTotalPedido.Size = New System.Drawing.Size(177, 29)
+        Me.lblTotalPedido.Size = New System.Drawing.Size(177, 40)
         Me.lblTotalPedido.TabIndex = 3
         Me.lblTotalPedido.Text = "0,00"
         Me.lblTotalPedido.TextAlign = System.Drawing.ContentAlignment.MiddleRight

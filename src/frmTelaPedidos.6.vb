@@ -362,21 +362,28 @@ Partial Public Class frmTelaPedidos
 
         If LimparTela = True Then
 
+            ' Each bound list is cleared twice: under Mono the first -1 only takes it back to its
+            ' first row.
             ' Any value other than "N", including an empty one, clears the field.
             If UCase(Trim(Fu_le_Meuini("Pedido", "LimparTransporte"))) <> "N" Then
+                cboxTransporteTB1.SelectedIndex = -1
                 cboxTransporteTB1.SelectedIndex = -1
             End If
 
             If UCase(Trim(Fu_le_Meuini("Pedido", "LimparCondPagto"))) <> "N" Then
                 cboxCondPagtoTB1.SelectedIndex = -1
+                cboxCondPagtoTB1.SelectedIndex = -1
             End If
 
             If UCase(Trim(Fu_le_Meuini("Pedido", "LimparVendedor"))) <> "N" Then
                 cboxRepresentante.SelectedIndex = -1
+                cboxRepresentante.SelectedIndex = -1
             End If
 
             ComboStatus1.SelectedIndex = -1
+            ComboStatus1.SelectedIndex = -1
 
+            ComboTipoPedido.SelectedIndex = -1
             ComboTipoPedido.SelectedIndex = -1
             TxtOrdemDeCompra.Text = ""
             txtOS.Text = ""
@@ -397,6 +404,7 @@ Partial Public Class frmTelaPedidos
         DataPedido.Value = Today
 
         If LimparVendedorINI = "S" Then
+            cboxVendedorTB1.SelectedIndex = -1
             cboxVendedorTB1.SelectedIndex = -1
         End If
 
