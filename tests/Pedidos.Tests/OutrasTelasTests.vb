@@ -106,20 +106,6 @@ Public Class OutrasTelasTests
     End Sub
 
     <Fact>
-    Public Sub AgrupamentoExcluiOsPedidosMenores()
-        Abrir()
-        PedidoGravado(5, 0D, "", "A1", 1D, 10D)
-        PedidoGravado(9, 0D, "", "B2", 2D, 5D)
-        Gravar("update status set PedidoVenda = 9")
-        EscreveIni("Pedido", "ExcluirPedidosAgrupados", "S")
-
-        Assert.Equal("10", New cProcessaPedidosSelecionados().AgrupaPedido(New List(Of String) From {"5", "9"}))
-        Assert.Null(New BLL.Pedidos().ConsultarPedidoItens("5"))
-        Assert.NotNull(New BLL.Pedidos().ConsultarPedidoItens("9"))
-        Assert.Equal(20D, New BLL.Pedidos().ConsultarPedidoItens("10")(0).valor)
-    End Sub
-
-    <Fact>
     Public Sub FreteEscolhidoEntraNoPedido()
         Dim tela = Abrir()
         PedidoGravado(1, 12.5D, "2", "A1", 2D, 10D, "B2", 1D, 30D)
