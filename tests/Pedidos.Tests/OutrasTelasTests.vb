@@ -9,25 +9,7 @@ Imports System.Windows.Forms
 Public Class OutrasTelasTests
     Implements IDisposable
 
-    ' What to do in a dialog once it shows: its modal loop keeps running the timer.
-    Private Shared ReadOnly Pendentes As New List(Of KeyValuePair(Of Type, Action(Of Form)))
-    Private Shared WithEvents Relógio As New Timer With {.Interval = 100}
     Private PastaMonitor As String
-
-    Private Shared Sub Quando(Of T As Form)(acao As Action(Of T))
-        Pendentes.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) acao(DirectCast(f, T))))
-        Relógio.Start()
-    End Sub
-
-    Private Shared Sub Relógio_Tick(sender As Object, e As EventArgs) Handles Relógio.Tick
-        For Each p In Pendentes.ToList()
-            Dim tela = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType() Is p.Key AndAlso f.Visible)
-            If tela IsNot Nothing Then
-                Pendentes.Remove(p)
-                p.Value.Invoke(tela)
-            End If
-        Next
-    End Sub
 
     ''' <summary>The main screen, cleared with its Limpar button as a user starts an order.</summary>
     Private Shared Function Abrir() As frmTelaPedidos
@@ -36,11 +18,6 @@ Public Class OutrasTelasTests
         Mensagens.Clear()
         Return tela
     End Function
-
-    ''' <summary>Raises a protected event handler, as a click on a label or a grid does.</summary>
-    Private Shared Sub Disparar(controle As Control, metodo As String, args As EventArgs)
-        controle.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(controle, {args})
-    End Sub
 
     ''' <summary>A saved order: items (code, quantity, price) and the header with their total.</summary>
     Private Shared Sub PedidoGravado(número As Integer, peso As Decimal, volumes As String, ParamArray itens() As Object)
@@ -61,7 +38,7 @@ Public Class OutrasTelasTests
     <Fact>
     Public Sub StatusNovoEUmRenomeado()
         Dim tela = Abrir()
-        Quando(Of FrmEditarStatus)(Sub(f)
+        QuandoAbrir(Of FrmEditarStatus)(Sub(f)
                                        f.BtnNovo.PerformClick()
                                        f.txtStatus.Text = "AGUARDANDO CLIENTE"
                                        f.BtnSalvar.PerformClick()
@@ -86,7 +63,7 @@ Public Class OutrasTelasTests
         PedidoGravado(2, 0D, "", "B2", 1D, 30D, "C3", 3D, 1.5D)
         PedidoGravado(3, 0D, "", "A1", 1D, 10D)
         Gravar("update status set PedidoVenda = 3")
-        Quando(Of FrmAgrupar)(Sub(f)
+        QuandoAbrir(Of FrmAgrupar)(Sub(f)
                                   For Each número In {"1", "2", "3"}
                                       f.NúmeroPedido.Text = número
                                       f.Button1.PerformClick()
@@ -116,8 +93,8 @@ Public Class OutrasTelasTests
         ' A price left in the item entry must not become a second freight line.
         tela.cboxValorTB1.Text = "5"
         Dim transportadoras As New List(Of String)
-        Quando(Of CalcularFrete)(Sub(f) f.Button1.PerformClick())
-        Quando(Of FrmSelecionaFrete)(Sub(f)
+        QuandoAbrir(Of CalcularFrete)(Sub(f) f.Button1.PerformClick())
+        QuandoAbrir(Of FrmSelecionaFrete)(Sub(f)
                                          transportadoras.AddRange(From r In f.DataGridViewSelecionarFrete.Rows.Cast(Of DataGridViewRow) Select CStr(r.Cells("Transportadora").Value))
                                          f.DataGridViewSelecionarFrete.CurrentCell = f.DataGridViewSelecionarFrete.Rows(1).Cells(0)
                                          f.Button1.PerformClick()
@@ -138,7 +115,7 @@ Public Class OutrasTelasTests
     Public Sub VolumesIncluídosEExcluídos()
         Dim tela = Abrir()
         tela.ComboVolume.SelectedIndex = 2
-        Quando(Of CalculoFreteVolumes)(Sub(f)
+        QuandoAbrir(Of CalculoFreteVolumes)(Sub(f)
                                            f.txtAltura.Text = "0,5"
                                            f.txtLargura.Text = "0,4"
                                            f.txtcomprimento.Text = "0,3"
@@ -150,7 +127,7 @@ Public Class OutrasTelasTests
 
         ' One more volume whose measures are not confirmed, then one taken out.
         tela.ComboVolume.SelectedIndex = 0
-        Quando(Of CalculoFreteVolumes)(Sub(f) f.Button2.PerformClick())
+        QuandoAbrir(Of CalculoFreteVolumes)(Sub(f) f.Button2.PerformClick())
         tela.IncluirVolumes.PerformClick()
         Assert.Equal("4", tela.TxtVolumes.Text)
         Assert.Equal("0,18", tela.TxtCubagem.Text)
@@ -175,7 +152,7 @@ Public Class OutrasTelasTests
             código += 1
         Next
         Dim estoques As New List(Of String)
-        Quando(Of FrmConsultaEstoque)(Sub(f)
+        QuandoAbrir(Of FrmConsultaEstoque)(Sub(f)
                                           estoques.AddRange(From r In f.DataGridView1.Rows.Cast(Of DataGridViewRow) Where Not r.IsNewRow Select CStr(r.Cells(0).Value) & ": " & CStr(r.Cells(1).Value))
                                           f.Close()
                                       End Sub)
@@ -218,7 +195,7 @@ Public Class OutrasTelasTests
         Gravar("insert into produtos (estoque_codigo, estoque_descrição, estoque_tabela) values ('P2', 'ACUCAR 1KG', 4.2)")
         Dim csv = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
         IO.File.WriteAllLines(csv, {"codigo;quantidade;preco", "P1;2", "P2;3;4,00"})
-        Quando(Of FrmImportarCSV)(Sub(f)
+        QuandoAbrir(Of FrmImportarCSV)(Sub(f)
                                       f.TxtArquivo.Text = csv
                                       f.Button2.PerformClick()
                                   End Sub)
@@ -259,7 +236,6 @@ Public Class OutrasTelasTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Pendentes.Clear()
         ' The monitor the program started for this test, found by its folder.
         If PastaMonitor IsNot Nothing Then
             For Each processo In Process.GetProcesses()

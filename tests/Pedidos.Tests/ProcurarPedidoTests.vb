@@ -73,23 +73,6 @@ Public Class ProcurarPedidoTests
         End If
     End Sub
 
-    ''' <summary>Raises a control's Click as a click on it does (the screen's handlers are private).</summary>
-    Private Shared Sub Clicar(controle As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(controle, {EventArgs.Empty})
-    End Sub
-
-    ''' <summary>Acts on the form of type T once the code under test shows it (as a modal dialog).</summary>
-    Private Shared Sub QuandoAbrir(Of T As Form)(ação As Action(Of T))
-        Dim relógio As New Timer With {.Interval = 100}
-        AddHandler relógio.Tick, Sub()
-                                     Dim tela = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
-                                     If tela Is Nothing Then Return
-                                     relógio.Dispose()
-                                     ação(tela)
-                                 End Sub
-        relógio.Start()
-    End Sub
-
     Private Shared Function Ler(sql As String, ParamArray valores() As Object) As Object
         Using conexão As New SqliteConnection("Data Source=" & App_Path() & "garmevio.mdb")
             conexão.Open()
@@ -158,7 +141,7 @@ Public Class ProcurarPedidoTests
         Dim f = AbrirProcura()
         f.BotãoFiltrar.PerformClick()
         Selecionar(p1)
-        Clicar(f.DataGridProcuraPed)
+        Disparar(f.DataGridProcuraPed, "OnClick", EventArgs.Empty)
 
         Dim itens = f.dgvProdutos.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Produto").Value & " " & r.Cells("Qte").Value & " " & r.Cells("Valor").Value)
         Assert.Equal({"P1 2 12,50", "P2 1 5,00"}, itens)
@@ -192,7 +175,7 @@ Public Class ProcurarPedidoTests
 
         Assert.Equal({orçamento}, Listados())
         Assert.Equal({"Ana Souza", "30,00"}, {f.DataGridProcuraPed.Rows(0).Cells("Nome Cliente").Value, f.DataGridProcuraPed.Rows(0).Cells("Valor").Value})
-        Clicar(f.DataGridProcuraPed)
+        Disparar(f.DataGridProcuraPed, "OnClick", EventArgs.Empty)
         Assert.Equal(2, f.dgvProdutos.Rows.Count)
     End Sub
 

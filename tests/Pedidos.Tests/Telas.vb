@@ -29,6 +29,27 @@ Friend Module Telas
         Return tela
     End Function
 
+    ''' <summary>Acts on the next form of type T once the code under test shows it (the dialogs are modal).</summary>
+    Friend Sub QuandoAbrir(Of T As Form)(ação As Action(Of T), Optional qual As Func(Of T, Boolean) = Nothing)
+        Dim relógio As New Timer With {.Interval = 100}
+        AddHandler relógio.Tick, Sub()
+                                     Dim aberto = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible AndAlso (qual Is Nothing OrElse qual(f)) AndAlso f.GetType().Name <> "MessageBoxForm")
+                                     If aberto Is Nothing Then Exit Sub
+                                     relógio.Dispose()
+                                     ação(aberto)
+                                 End Sub
+        relógio.Start()
+    End Sub
+
+    ''' <summary>Raises a control's protected On… method, as a click or a key on it does (the screens' handlers are private).</summary>
+    Friend Sub Disparar(alvo As Object, método As String, argumento As EventArgs)
+        Dim tipo = alvo.GetType()
+        Do Until tipo.GetMethod(método, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly) IsNot Nothing
+            tipo = tipo.BaseType
+        Loop
+        tipo.GetMethod(método, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly).Invoke(alvo, {argumento})
+    End Sub
+
     Private Sub Relógio_Tick(sender As Object, e As EventArgs) Handles Relógio.Tick
         For Each caixa In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
             Mensagens.Add(CStr(caixa.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(caixa)))

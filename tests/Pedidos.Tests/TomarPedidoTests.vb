@@ -200,7 +200,7 @@ Public Class TomarPedidoTests
     <Fact>
     Public Sub MenuDoItemMostraOKit()
         Dim menu As New System.ComponentModel.CancelEventArgs
-        Chamar(tela.MenuContextoPedidos, "OnOpening", menu)
+        Disparar(tela.MenuContextoPedidos, "OnOpening", menu)
         Assert.True(menu.Cancel)
 
         Gravar("insert into kit (codpro, item, qtde, valor) values (?, ?, ?, ?)", "P1", "P2", 2D, 5D)
@@ -283,7 +283,7 @@ Public Class TomarPedidoTests
         Itens()
         tela.txtPedCliTB1.Text = "PC-1"
         tela.ComboStatus1.SelectedValue = "01"
-        Chamar(tela.Label2, "OnClick", EventArgs.Empty)
+        Disparar(tela.Label2, "OnClick", EventArgs.Empty)
         Assert.Equal(-1, tela.ComboStatus1.SelectedIndex)
 
         tela.ComboStatus1.SelectedValue = "01"
@@ -340,8 +340,8 @@ Public Class TomarPedidoTests
     <Fact>
     Public Sub NúmeroDoPedido()
         Dim letra As New KeyPressEventArgs("a"c), dígito As New KeyPressEventArgs("7"c)
-        Chamar(tela.txtPedNumTB1, "OnKeyPress", letra)
-        Chamar(tela.txtPedNumTB1, "OnKeyPress", dígito)
+        Disparar(tela.txtPedNumTB1, "OnKeyPress", letra)
+        Disparar(tela.txtPedNumTB1, "OnKeyPress", dígito)
         Assert.True(letra.Handled)
         Assert.False(dígito.Handled)
 
@@ -433,27 +433,7 @@ Public Class TomarPedidoTests
 
     ''' <summary>The key reaches the control's KeyDown (the form's too, with KeyPreview, when it is the form).</summary>
     Private Sub Tecla(controle As Control, tecla As Keys)
-        Chamar(controle, "OnKeyDown", New KeyEventArgs(tecla))
-    End Sub
-
-    Private Sub Chamar(alvo As Object, método As String, argumento As EventArgs)
-        Dim tipo = alvo.GetType()
-        Do Until tipo.GetMethod(método, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly) IsNot Nothing
-            tipo = tipo.BaseType
-        Loop
-        tipo.GetMethod(método, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly).Invoke(alvo, {argumento})
-    End Sub
-
-    ''' <summary>Acts on the next dialog of type T once it is shown (the dialogs are modal).</summary>
-    Private Sub QuandoAbrir(Of T As Form)(ação As Action(Of T), Optional qual As Func(Of T, Boolean) = Nothing)
-        Dim relógio As New Timer With {.Interval = 100}
-        AddHandler relógio.Tick, Sub()
-                                     Dim aberto = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible AndAlso (qual Is Nothing OrElse qual(f)) AndAlso f.GetType().Name <> "MessageBoxForm")
-                                     If aberto Is Nothing Then Exit Sub
-                                     relógio.Stop()
-                                     ação(aberto)
-                                 End Sub
-        relógio.Start()
+        Disparar(controle, "OnKeyDown", New KeyEventArgs(tecla))
     End Sub
 
     Private Function Lançamentos() As Integer()
