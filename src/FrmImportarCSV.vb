@@ -36,14 +36,12 @@ Public Class FrmImportarCSV
                     If Campos.Length > 2 AndAlso IsNumeric(Campos(2)) Then
                         frmTelaPedidos.cboxValorTB1.Text = Campos(2).Trim
                     End If
-                    frmTelaPedidos.VerificarLançamento("pedido1")
                     frmTelaPedidos.AdicionaProdWped01_TB1()
                     Importados += 1
                 End If
             End If
         Next
         frmTelaPedidos.AtualizaTela_TB1()
-        frmTelaPedidos.ValorLabel_TB1()
         MsgBox(Importados & " itens importados.", MsgBoxStyle.Information)
         Me.Close()
     End Sub

@@ -48,31 +48,18 @@ Partial Public Class frmProcurarPedido
         Close()
     End Sub
 
+    ' The order filters as Load fills the list, kept at the first switch.
+    Private FiltrosPedidos As Object()
+
     ''' <summary>
     ''' Switches the filter list between orders (the list Load fills) and quotes (the filters
     ''' ChamaFiltroOrçamento knows) and clears both grids.
     ''' </summary>
     Private Sub radioPedidos_Click(sender As Object, e As EventArgs) Handles radioPedidos.Click, radioOrçamento.Click
+        If FiltrosPedidos Is Nothing Then FiltrosPedidos = cboxFiltroClass.Items.Cast(Of Object).ToArray()
         cboxFiltroClass.Items.Clear()
         If radioPedidos.Checked = True Then
-            cboxFiltroClass.Items.Add("")
-            cboxFiltroClass.Items.Add("Pedido")
-            cboxFiltroClass.Items.Add("Nome Cliente")
-            cboxFiltroClass.Items.Add("Código Cliente")
-            cboxFiltroClass.Items.Add("Vendedor")
-            cboxFiltroClass.Items.Add("Tipo")
-            cboxFiltroClass.Items.Add("Faturados")
-            cboxFiltroClass.Items.Add("Não Faturados")
-            cboxFiltroClass.Items.Add("Roteiro")
-            cboxFiltroClass.Items.Add("Transporte")
-            cboxFiltroClass.Items.Add("Faturamento Mínimo")
-            cboxFiltroClass.Items.Add("Pedido do Cliente")
-            cboxFiltroClass.Items.Add("Ordem de Compra")
-            cboxFiltroClass.Items.Add("Nota Fiscal")
-            cboxFiltroClass.Items.Add("Rastreio")
-            cboxFiltroClass.Items.Add("Orçamento")
-            cboxFiltroClass.Items.Add("Valor")
-            cboxFiltroClass.Items.Add("Pedidos sem lançamento zero")
+            cboxFiltroClass.Items.AddRange(FiltrosPedidos)
         Else
             cboxFiltroClass.Items.Add("")
             cboxFiltroClass.Items.Add("Número Orçamento")

@@ -325,7 +325,7 @@ Partial Public Class frmTelaPedidos
 
     ''' <summary>
     ''' Saves the order on screen by its operation: Orçamento as a quote, Troca over the order being
-    ''' exchanged, Conferência as a check, any other (Venda, Retirada, Devolução, Presente ...)
+    ''' exchanged, any other (Venda, Retirada, Devolução, Presente ...)
     ''' through OperaçaoVenda. An order saved again first returns its stock movement and loses its
     ''' old rows, since OperaçaoVenda writes them all anew.
     ''' </summary>
@@ -344,10 +344,10 @@ Partial Public Class frmTelaPedidos
                 OperaçaoOrçamento()
             Case "TROCA"
                 GravarPedidoTroca(cboxOperacaoTB1.Text, txtPedNumTB1.Text, CDec(lblTotalPedido.Text))
-            Case "CONFERÊNCIA"
-                OperaçãoConferência()
             Case Else
-                If Val(txtPedNumTB1.Text) <> 0 Then
+                ' OperaçaoVenda refuses volumes of more than three characters before it writes: the
+                ' saved order stays then.
+                If Val(txtPedNumTB1.Text) <> 0 AndAlso TxtVolumes.Text.Length <= 3 Then
                     UltimoPedido1 = Val(txtPedNumTB1.Text)
                     If cboxOperacaoTB1.Text.ToUpper = "RETIRADA" Or BaixarEstoquePedidoINI = "S" Then
                         ws_troca = "S"

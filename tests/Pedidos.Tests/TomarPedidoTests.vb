@@ -238,6 +238,19 @@ Public Class TomarPedidoTests
         Assert.Empty(Mensagens)
     End Sub
 
+    ''' <summary>A saved order opened again and refused for its volumes keeps its rows.</summary>
+    <Fact>
+    Public Sub VendaRecusadaAoRegravarContinuaGravada()
+        Itens()
+        tela.btnSalvar.PerformClick()
+        Digitar(tela.txtPedNumTB1, "1")
+        tela.TxtVolumes.Text = "1000"
+        tela.btnSalvar.PerformClick()
+
+        Assert.Equal("Atenção! verificar volumes: 1000", Mensagens.Last)
+        Assert.Equal({0, 1, 2}, Valores(Of Long)("select lançamento from pedidos where número = 1 order by lançamento"))
+    End Sub
+
     ''' <summary>Order numbers follow status.PedidoVenda; quotes follow the highest quote, from 3.</summary>
     <Fact>
     Public Sub PróximoNúmero()
