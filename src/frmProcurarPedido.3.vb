@@ -61,7 +61,7 @@ Partial Public Class frmProcurarPedido
         Else
             DataGridProcuraPed.Columns("Transporte").Width = 300
             DataGridProcuraPed.Columns("tipo").Width = 80
-            DataGridProcuraPed.Columns("ST").Width = 0
+            DataGridProcuraPed.Columns("ST").Width = DataGridProcuraPed.Columns("ST").MinimumWidth
             DataGridProcuraPed.Columns("status").Width = 100
             DataGridProcuraPed.Columns("Rastreio").Width = 80
             DataGridProcuraPed.Columns("volume").Width = 50
@@ -71,7 +71,7 @@ Partial Public Class frmProcurarPedido
             DataGridProcuraPed.Columns("Volume Total").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             DataGridProcuraPed.Columns("Recebido").Width = 70
             DataGridProcuraPed.Columns("Atraso").Width = 60
-            DataGridProcuraPed.Columns("faltas").Width = 0
+            DataGridProcuraPed.Columns("faltas").Width = DataGridProcuraPed.Columns("faltas").MinimumWidth
             Contador = 0
             TotalPedidoAFaturar = 0
             If UCase(Fu_le_Meuini("Pedido", "VerificarPendencia", 3)) = "S" Then

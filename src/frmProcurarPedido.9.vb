@@ -148,15 +148,15 @@ Partial Public Class frmProcurarPedido
     End Sub
 
     Private Sub Label4_Click(sender As Object, e As EventArgs) Handles Label4.Click
-
+        frmProcurarPedido_KeyDown(sender, New KeyEventArgs(Keys.F9))
     End Sub
 
     Private Sub Label6_Click(sender As Object, e As EventArgs) Handles Label6.Click
-
+        frmProcurarPedido_KeyDown(sender, New KeyEventArgs(Keys.F11))
     End Sub
 
     Private Sub Label7_Click(sender As Object, e As EventArgs) Handles Label7.Click
-
+        frmProcurarPedido_KeyDown(sender, New KeyEventArgs(Keys.Delete))
     End Sub
 
 End Class

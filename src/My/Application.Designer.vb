@@ -19,6 +19,8 @@ Namespace My
             Me.EnableVisualStyles = True
             Me.SaveMySettingsOnExit = True
             Me.ShutDownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
+            ' An exception that no handler catches shows the standard error dialog and the program goes on, as on .NET (Mono ends the process); Quit ends it.
+            AddHandler Global.System.Windows.Forms.Application.ThreadException, Sub(sender, e) If New Global.System.Windows.Forms.ThreadExceptionDialog(e.Exception).ShowDialog() = Global.System.Windows.Forms.DialogResult.Abort Then Global.System.Environment.Exit(0)
         End Sub
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>

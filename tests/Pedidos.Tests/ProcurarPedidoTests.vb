@@ -302,6 +302,46 @@ Public Class ProcurarPedidoTests
     End Sub
 
     <Fact>
+    Public Sub ExcluiPedidoPeloRótuloDel()
+        Dim p1 = Salvar(1, "P1", 2, 12.5)
+        Dim f = AbrirProcura()
+        f.BotãoFiltrar.PerformClick()
+        Selecionar(p1)
+        Disparar(f.Label7, "OnClick", EventArgs.Empty)
+
+        Assert.Equal({"Confirma exclusão do pedido " & p1 & " ?"}, Mensagens)
+        Assert.Empty(Listados())
+    End Sub
+
+    <Fact>
+    Public Sub LayoutCompletoFiltraPorTipoEAbreOPedido()
+        EscreveIni("Pedido", "Status", "S")
+        Gravar("INSERT INTO tipopedido (codigo, tipo) VALUES ('02', 'BONIFICAÇÃO')")
+        Gravar("INSERT INTO Regiao (codigo, descricao) VALUES (7, 'NORTE')")
+        Gravar("UPDATE clientes SET regiao = 7")
+        ' Carrier and type as the screen sets them; the second order then gets the other type.
+        Dim pedidos = {1, 2}.Select(Function(cliente)
+                                        Tela.cboxTransporteTB1.SelectedValue = 2
+                                        Tela.ComboTipoPedido.SelectedValue = "01"
+                                        Return Salvar(cliente, "P1", 3 - cliente, 12.5)
+                                    End Function).ToArray()
+        Dim p1 = pedidos(0), p2 = pedidos(1)
+        Gravar("UPDATE pedidos SET tipopedido = '02' WHERE número = ?", p2)
+        Dim f = AbrirProcura()
+        f.BotãoFiltrar.PerformClick()
+        Assert.Equal({p2, p1}, Listados())
+        Assert.Equal("PAC", f.DataGridProcuraPed.Rows(0).Cells("Transporte").Value)
+
+        f.cboxFiltroClass.SelectedItem = "Tipo"
+        f.ComboProcura.Text = "NORMAL"
+        f.BotãoFiltrar.PerformClick()
+        Assert.Equal({p1}, Listados())
+        f.cmdConfirmaPedido.PerformClick()
+        Assert.Equal("Ana Souza", Tela.txtNomeCliTB1.Text)
+        Assert.Equal("25,00", Tela.lblTotalPedido.Text)
+    End Sub
+
+    <Fact>
     Public Sub ExportaCotaçãoParaExcel()
         Dim p1 = Salvar(1, "P1", 2, 12.5, "P2", 1, 5)
         Dim f = AbrirProcura()
