@@ -128,6 +128,7 @@ Partial Public Class frmTelaPedidos
                     cmd.ExecuteNonQuery()
                     ConexaoWped.Close()
                     AtualizaTela_TB1()
+                    ValorLabel_TB1()
                 Catch ex As Exception
                     MsgBox("Erro: " & Err.Description)
                 End Try

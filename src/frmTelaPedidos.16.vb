@@ -31,7 +31,7 @@ Partial Public Class frmTelaPedidos
 
     ''' <summary>
     ''' Totals of Pedido1: the order total (sum of Total, which the discount line lowers), the
-    ''' quantity of the items and the discounts.
+    ''' quantity of the products and the discounts.
     ''' </summary>
     Public Sub ValorLabel_TB1()
         If ConexaoWped.State = ConnectionState.Closed Then
@@ -39,9 +39,11 @@ Partial Public Class frmTelaPedidos
             ConexaoWped.Open()
         End If
 
-        Sql = "select sum(Qte) as TotalItens, sum(Desconto) as TotalDesconto, sum(Total) as TotalPedido from Pedido1"
+        ' The item count leaves out the discount lines (product 00000).
+        Sql = "select sum(iif(Produto = ?, 0, Qte)) as TotalItens, sum(Desconto) as TotalDesconto, sum(Total) as TotalPedido from Pedido1"
         Try
             cmd = New OleDbCommand(Sql, ConexaoWped)
+            cmd.Parameters.AddWithValue("?", "00000")
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If MyDR.Read Then
                 ' An empty Pedido1 gives null sums, shown as zero.

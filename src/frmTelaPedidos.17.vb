@@ -466,8 +466,11 @@ Partial Public Class frmTelaPedidos
         FrmRecebimento.Show()
     End Sub
 
+    ''' <summary>
+    ''' Clientes (F8): the customer search, as F3.
+    ''' </summary>
     Private Sub Label60_Click(sender As Object, e As EventArgs) Handles Label60.Click
-
+        lblProcuraCLientes_Click(sender, e)
     End Sub
 
     Private Sub tabelaPedidos_Click(sender As Object, e As EventArgs) Handles tabelaPedidos.Click
@@ -476,7 +479,7 @@ Partial Public Class frmTelaPedidos
 
     ''' <summary>
     ''' The keys of the status bar: F2 Produtos, F3 Clientes, F4 Transportadora, F5 Agrupar,
-    ''' F6 Receber and F12 Caixa (the payment), F7 Lembrete, F9 Editar Item, F10 Grava, F11 Clonar.
+    ''' F6 Receber and F12 Caixa (the payment), F7 Lembrete, F8 Clientes, F9 Editar Item, F10 Grava, F11 Clonar.
     ''' </summary>
     Private Sub frmTelaPedidos_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
@@ -486,6 +489,7 @@ Partial Public Class frmTelaPedidos
             Case Keys.F5 : Label34_Click(sender, e)
             Case Keys.F6, Keys.F12 : lblCaixa_Click(sender, e)
             Case Keys.F7 : Label29_Click(sender, e)
+            Case Keys.F8 : Label60_Click(sender, e)
             Case Keys.F9 : Label93_Click(sender, e)
             Case Keys.F10 : Label71_Click(sender, e)
             Case Keys.F11 : NovoPedido_Click(sender, e)

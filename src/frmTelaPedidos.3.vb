@@ -1085,7 +1085,6 @@ Partial Public Class frmTelaPedidos
         Me.cboxTabelaTB1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.cboxTabelaTB1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cboxTabelaTB1.FormattingEnabled = True
-        Me.cboxTabelaTB1.ItemHeight = 13
         Me.cboxTabelaTB1.Location = New System.Drawing.Point(191, 463)
         Me.cboxTabelaTB1.Name = "cboxTabelaTB1"
         Me.cboxTabelaTB1.Size = New System.Drawing.Size(76, 21)

@@ -191,6 +191,8 @@ Partial Public Class frmTelaPedidos
         txtCodClienteTB1.Text = "00000"
         cboxOperacaoTB1.Text = "Venda"
         cboxTabelaTB1.Text = "Tabela"
+        ' Mono draws the text of a list one can type in one pixel low, in a box as high as the font, so the price's comma loses its tail ("2,50" reads "2.50"); .NET shows it whole.
+        GetType(TextBoxBase).GetProperty("TopMargin", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.SetValue(GetType(ComboBox).GetField("textbox_ctrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(cboxValorTB1), 0)
         DataEntrega.Value = Today
         DataPedido.Value = Today
         gbSituação_TB1.Visible = False

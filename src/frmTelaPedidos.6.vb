@@ -79,7 +79,7 @@ Partial Public Class frmTelaPedidos
                 Desconto1 = VB6.Format(CDbl(txtDescValorTB1.Text), "###,##0.00")
                 SubTotal1 = CStr(-Desconto1)
 
-                DescricaoProduto1 = "DESCONTO " & FormatCurrency(Val(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
+                DescricaoProduto1 = "DESCONTO " & FormatCurrency(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
 
             Else
 
@@ -111,7 +111,7 @@ Partial Public Class frmTelaPedidos
 
             SubTotal1 = CStr(-Desconto1)
 
-            DescricaoProduto1 = "DESCONTO " & FormatCurrency(Val(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
+            DescricaoProduto1 = "DESCONTO " & FormatCurrency(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
 
         Else
 
@@ -200,7 +200,7 @@ Partial Public Class frmTelaPedidos
 
                     SubTotal1 = -Desconto1
 
-                    DescricaoProduto1 = "DESCONTO " & FormatCurrency(Val(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
+                    DescricaoProduto1 = "DESCONTO " & FormatCurrency(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
 
                     Exit Sub
 
@@ -227,7 +227,7 @@ Partial Public Class frmTelaPedidos
                 Desconto1 = FormatCurrency((lblTotalPedido.Text * txtDescPercentualTB1.Text) / 100, 2)
                 SubTotal1 = -Desconto1
 
-                DescricaoProduto1 = "DESCONTO " & FormatCurrency(Val(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
+                DescricaoProduto1 = "DESCONTO " & FormatCurrency(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
 
             Else
 

@@ -50,7 +50,7 @@ Public Class TomarPedidoTests
                                               busca.DataGridViewProcuraCliente.Rows(0).Selected = True
                                               busca.Button2.PerformClick()
                                           End Sub)
-        tela.Button2.PerformClick()
+        Tecla(tela, Keys.F8)
 
         Assert.Equal("00002", tela.txtCodClienteTB1.Text)
         Assert.Equal("BRUNO LIMA", tela.txtNomeCliTB1.Text)
@@ -122,16 +122,18 @@ Public Class TomarPedidoTests
         Assert.StartsWith("DESCONTO", CStr(tela.DataGridviewPedido1.Rows(2).Cells("Descrição").Value))
         Assert.Equal("27,00", tela.lblTotalPedido.Text)
         Assert.Equal("3,00", tela.lblDescontoTB1.Text)
+        Assert.Equal("3,00", tela.lblTotalItens.Text)
         Assert.Equal("", tela.txtDescValorTB1.Text)
     End Sub
 
     <Fact>
     Public Sub DescontoEmPercentual()
         Itens()
-        Digitar(tela.txtDescPercentualTB1, "5")
+        Digitar(tela.txtDescPercentualTB1, "4,52")
 
-        Assert.Equal("28,50", tela.lblTotalPedido.Text)
-        Assert.Equal("1,50", tela.lblDescontoTB1.Text)
+        Assert.Equal("DESCONTO R$ 4,52 % SOBRE R$ 30,00", tela.DataGridviewPedido1.Rows(2).Cells("Descrição").Value)
+        Assert.Equal("28,64", tela.lblTotalPedido.Text)
+        Assert.Equal("1,36", tela.lblDescontoTB1.Text)
     End Sub
 
     ''' <summary>[Pedido] DescontoMaximo=10 (%): above it only the supervisor's password (SenhaDesconto=1234).</summary>
@@ -327,6 +329,7 @@ Public Class TomarPedidoTests
         tela.Recuperar.PerformClick()
 
         Assert.Equal({"P1", "P2"}, tela.DataGridviewPedido1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Produto").Value)))
+        Assert.Equal("30,00", tela.lblTotalPedido.Text)
     End Sub
 
     <Fact>
