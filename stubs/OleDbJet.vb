@@ -183,11 +183,13 @@ Namespace Global.System.Data.OleDb
 
         ' A text wholly a number of the current culture ("1.234,50", "12,5") for a number column,
         ' or a date / time of it ("15/12/2026 10:00:00", "10:00:00") for a date column; Nothing
-        ' when the text stays as it is.
+        ' when the text stays as it is. Digits with one dot and no comma ("15.200") are the decimal
+        ' point the code sends after Replace(",", ".") or TrocaPontoVirgula.
         Private Shared Function Converte(texto As String, tipo As String) As Object
             Dim formato = CultureInfo.CurrentCulture.NumberFormat
             Select Case If(tipo, "").ToUpperInvariant()
                 Case "INT", "INTEGER", "DOUBLE", "DECIMAL", "BIT"
+                    If Regex.IsMatch(texto, "^\s*[-+]?\d+\.\d+\s*$") Then Return Decimal.Parse(texto, NumberStyles.Number, CultureInfo.InvariantCulture)
                     If Regex.IsMatch(texto, "^\s*[-+]?(\d{1,3}(" & Regex.Escape(formato.NumberGroupSeparator) & "\d{3})+|\d+)(" & Regex.Escape(formato.NumberDecimalSeparator) & "\d+)?\s*$") Then
                         Return Decimal.Parse(texto, NumberStyles.Number, CultureInfo.CurrentCulture)
                     End If

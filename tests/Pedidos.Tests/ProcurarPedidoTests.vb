@@ -222,7 +222,7 @@ Public Class ProcurarPedidoTests
         Selecionar(p1)
         QuandoAbrir(Of FrmFrete)(Sub(t)
                                      t.txtFrete.Text = "15,00"
-                                     t.txtPeso.Text = "2,5"
+                                     t.txtPeso.Text = "15,200" ' 15,2 as FrmFrete shows it after Enter
                                      t.txtVolume.Text = "3"
                                      t.Button1.PerformClick()
                                  End Sub)
@@ -230,7 +230,7 @@ Public Class ProcurarPedidoTests
         Global.Pedidos.My.MyProject.Forms.FrmFrete = Nothing
 
         Assert.Equal("Operação concluída, foram atualizados 1 registros.", Mensagens.Last)
-        Assert.Equal("3 2.5", Ler("SELECT volume || ' ' || pesobruto FROM pedidos WHERE número = ? AND lançamento = 0", p1))
+        Assert.Equal("3 15.2", Ler("SELECT volume || ' ' || pesobruto FROM pedidos WHERE número = ? AND lançamento = 0", p1))
         ' The freight is a line of its own, under the freight code of the ini.
         Assert.Equal(15.0, CDbl(Ler("SELECT valor FROM pedidos WHERE número = ? AND lançamento = 2 AND produto = '01000'", p1)))
     End Sub
