@@ -176,7 +176,7 @@ Public Class ImpressaoTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Global.Pedidos.My.MyProject.Forms.frmTelaPedidos = Nothing
+        SoltarTelas()
     End Sub
 
 End Class

@@ -45,7 +45,7 @@ Public Class ProcurarPedidoTests
     End Function
 
     Private Function AbrirProcura() As frmProcurarPedido
-        Procura?.Dispose()
+        Soltar(Procura)
         Procura = New frmProcurarPedido
         Procura.Show()
         Return Procura
@@ -473,9 +473,9 @@ Public Class ProcurarPedidoTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Procura?.Dispose()
+        Soltar(Procura)
         If Directory.Exists(App_Path() & "arquivos") Then Directory.Delete(App_Path() & "arquivos", True)
-        Global.Pedidos.My.MyProject.Forms.frmTelaPedidos = Nothing
+        SoltarTelas()
     End Sub
 
 End Class

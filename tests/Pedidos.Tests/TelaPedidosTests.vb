@@ -24,7 +24,7 @@ Public Class TelaPedidosTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Global.Pedidos.My.MyProject.Forms.frmTelaPedidos = Nothing
+        SoltarTelas()
     End Sub
 
 End Class

@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.Reflection
 Imports System.Windows.Forms
 
@@ -19,7 +20,7 @@ Friend Module Telas
         Mensagens.Clear()
         Resposta = DialogResult.Yes
         Relógio.Start()
-        Global.Pedidos.My.MyProject.Forms.frmTelaPedidos = Nothing
+        SoltarTelas()
         Dim tela = Global.Pedidos.My.MyProject.Forms.frmTelaPedidos
         tela.Show()
         Application.DoEvents()
@@ -27,6 +28,37 @@ Friend Module Telas
         Mensagens.Remove("Pedido não encontrado.")
         tela.txtPedNumTB1.Text = ""
         Return tela
+    End Function
+
+    ''' <summary>Lets go of the screens' default instances (My.Forms), as Soltar does.</summary>
+    Friend Sub SoltarTelas()
+        Dim formulários = Global.Pedidos.My.MyProject.Forms
+        For Each campo In formulários.GetType().GetFields().Where(Function(c) GetType(Form).IsAssignableFrom(c.FieldType))
+            Soltar(CType(campo.GetValue(formulários), Form))
+            campo.SetValue(formulários, Nothing)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Disposes a screen, then the fonts its controls and grid columns were given, here on the test
+    ''' thread: left to Mono's finalizer, they are deleted while the next screen lays out text, which
+    ''' libgdiplus does not bear (a native double free, issue 16). Control.DefaultFont is shared: it stays.
+    ''' </summary>
+    Friend Sub Soltar(tela As Form)
+        If tela Is Nothing Then Exit Sub
+        Dim fontes = FontesDadas(tela).Where(Function(f) f IsNot Nothing AndAlso f IsNot Control.DefaultFont).ToList()
+        tela.Dispose()
+        For Each fonte In fontes
+            If fonte.FontFamily IsNot Control.DefaultFont.FontFamily Then fonte.FontFamily.Dispose()
+            fonte.Dispose()
+        Next
+    End Sub
+
+    Private Function FontesDadas(controle As Control) As IEnumerable(Of Font)
+        Dim dadas = {CType(GetType(Control).GetField("font", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(controle), Font)}.AsEnumerable()
+        Dim grade = TryCast(controle, DataGridView)
+        If grade IsNot Nothing Then dadas = dadas.Concat(grade.Columns.Cast(Of DataGridViewColumn).SelectMany(Function(c) {c.DefaultCellStyle.Font, c.HeaderCell.Style.Font})).Append(grade.DefaultCellStyle.Font)
+        Return dadas.Concat(controle.Controls.Cast(Of Control).SelectMany(AddressOf FontesDadas))
     End Function
 
     ''' <summary>Acts on the next form of type T once the code under test shows it (the dialogs are modal).</summary>

@@ -474,14 +474,7 @@ Public Class TomarPedidoTests
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Global.Pedidos.My.MyProject.Forms.FrmProcuraCliente = Nothing
-        Global.Pedidos.My.MyProject.Forms.PROCURAPRODUTOS = Nothing
-        Global.Pedidos.My.MyProject.Forms.FrmSenhaMaster = Nothing
-        Global.Pedidos.My.MyProject.Forms.frmProcurarPedido = Nothing
-        Global.Pedidos.My.MyProject.Forms.frmProcuraTransportadora = Nothing
-        Global.Pedidos.My.MyProject.Forms.FrmLembrete = Nothing
-        Global.Pedidos.My.MyProject.Forms.FrmRecebimento = Nothing
-        Global.Pedidos.My.MyProject.Forms.frmTelaPedidos = Nothing
+        SoltarTelas()
     End Sub
 
 #End Region
