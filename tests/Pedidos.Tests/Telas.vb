@@ -11,6 +11,8 @@ Friend Module Telas
     Friend ReadOnly Mensagens As New List(Of String)
     Friend Resposta As DialogResult = DialogResult.Yes
     Private WithEvents Relógio As New Timer With {.Interval = 100}
+    ''' <summary>The font a control was given (Mono's Control.font), Nothing where it takes its parent's.</summary>
+    Private ReadOnly FonteDada As FieldInfo = GetType(Control).GetField("font", BindingFlags.NonPublic Or BindingFlags.Instance)
 
     Friend Function AbrirTelaPedidos(Optional empresa As String = "1") As frmTelaPedidos
         Banco.Preparar()
@@ -55,7 +57,7 @@ Friend Module Telas
     End Sub
 
     Private Function FontesDadas(controle As Control) As IEnumerable(Of Font)
-        Dim dadas = {CType(GetType(Control).GetField("font", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(controle), Font)}.AsEnumerable()
+        Dim dadas = {CType(FonteDada.GetValue(controle), Font)}.AsEnumerable()
         Dim grade = TryCast(controle, DataGridView)
         If grade IsNot Nothing Then dadas = dadas.Concat(grade.Columns.Cast(Of DataGridViewColumn).SelectMany(Function(c) {c.DefaultCellStyle.Font, c.HeaderCell.Style.Font})).Append(grade.DefaultCellStyle.Font)
         Return dadas.Concat(controle.Controls.Cast(Of Control).SelectMany(AddressOf FontesDadas))
