@@ -10,7 +10,7 @@ Public Class _Default
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
 
-        If Request.QueryString("idpedido") IsNot Nothing Then NuPedido = Request.QueryString("idpedido")
+        If Request.QueryString("idpedido") IsNot Nothing Then Integer.TryParse(Request.QueryString("idpedido"), NuPedido)
 
         GridView1.Columns(0).HeaderStyle.HorizontalAlign = HorizontalAlign.Left
         GridView1.Columns(1).HeaderStyle.HorizontalAlign = HorizontalAlign.Left

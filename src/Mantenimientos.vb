@@ -76,13 +76,13 @@ Public Class Mantenimientos
                 Dim dta As New SqlCommand(consulta, c)
                 Dim data As New SqlDataAdapter(dta)
                 data.Fill(dt)
-
-                Desconectar()
             End If
 
         Catch ex As Exception
             RaiseEvent Err(ex.Message)
 
+        Finally
+            Desconectar()
         End Try
 
         ' On an error the table comes back empty instead of Nothing, so it looks the same as a
@@ -99,7 +99,6 @@ Public Class Mantenimientos
             If Conectar() Then
                 Dim cmdInsertar As New SqlCommand(consulta, c)
                 cmdInsertar.ExecuteNonQuery()
-                Desconectar()
                 resultado = True
             Else
                 resultado = False
@@ -109,6 +108,8 @@ Public Class Mantenimientos
             RaiseEvent Err(ex.Message)
             resultado = False
 
+        Finally
+            Desconectar()
         End Try
 
         Return resultado
@@ -121,7 +122,6 @@ Public Class Mantenimientos
             If Conectar() Then
                 Dim insertar As New SqlCommand(consulta, c)
                 insertar.ExecuteNonQuery()
-                Desconectar()
                 resultado = True
             Else
                 resultado = False
@@ -131,6 +131,8 @@ Public Class Mantenimientos
             RaiseEvent Err(ex.Message)
             resultado = False
 
+        Finally
+            Desconectar()
         End Try
 
         Return resultado
@@ -143,7 +145,6 @@ Public Class Mantenimientos
             If Conectar() Then
                 Dim insertar As New SqlCommand(consulta, c)
                 insertar.ExecuteNonQuery()
-                Desconectar()
                 resultado = True
             Else
                 resultado = False
@@ -153,6 +154,8 @@ Public Class Mantenimientos
             RaiseEvent Err(ex.Message)
             resultado = False
 
+        Finally
+            Desconectar()
         End Try
 
         Return resultado

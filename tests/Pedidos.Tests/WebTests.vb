@@ -36,6 +36,14 @@ Public Class WebTests
         Assert.Single(sitio.Erros)
     End Sub
 
+    <Fact>
+    Public Sub Consulta_e_comandos_com_erro_fecham_a_conexao()
+        Dim sitio = Site(Pedido7)
+
+        Assert.Equal({"Closed", "Closed", "Closed", "Closed"}, sitio.EstadosDepoisDeErro("SELECT * FROM Nada", "INSERT INTO Nada VALUES (1)", "UPDATE Nada SET a = 1", "DELETE FROM Nada"))
+        Assert.Equal(4, sitio.Erros.Count)
+    End Sub
+
     ' Without sql there is no PosDB.db; with it, sqlite3 makes the database from the site's schema, as the
     ' build does, and runs sql on it.
     Private Shared Function Site(sql As String, <CallerFilePath> Optional arquivo As String = "") As Sitio
@@ -60,8 +68,21 @@ End Class
 Public Class Sitio
     Inherits MarshalByRefObject
 
-    Private WithEvents Man As New Mantenimientos
+    Private WithEvents Man As New ManSitio
     Public ReadOnly Erros As New List(Of String)
+
+    ' Consultar, Insertar, Actualizar and Eliminar in turn, each given its statement; the state of the connection after each.
+    Public Function EstadosDepoisDeErro(ParamArray consultas() As String) As String()
+        Man.Consultar(consultas(0))
+        Dim estados = {Man.Estado}.ToList()
+        Man.Insertar(consultas(1))
+        estados.Add(Man.Estado)
+        Man.Actualizar(consultas(2))
+        estados.Add(Man.Estado)
+        Man.Eliminar(consultas(3))
+        estados.Add(Man.Estado)
+        Return estados.ToArray()
+    End Function
 
     Private Sub Man_Err(descipcion As String) Handles Man.Err
         Erros.Add(descipcion)
@@ -73,5 +94,14 @@ Public Class Sitio
 
     Public Function VerCliente(NuPedido As String) As String
         Return Man.VerCliente(NuPedido)
+    End Function
+End Class
+
+' Mantenimientos with the state of its connection c.
+Public Class ManSitio
+    Inherits Mantenimientos
+
+    Public Function Estado() As String
+        Return c.State.ToString()
     End Function
 End Class
