@@ -83,6 +83,7 @@ Public Class cProcessaPedidosSelecionados
 
             If ListaPedidos Is Nothing Then
                 MsgBox("Erro inserindo itens do pedido: " & i & " no agrupamento.", MsgBoxStyle.Critical)
+                wErro = True
                 Exit Sub
             End If
 
@@ -99,7 +100,7 @@ Public Class cProcessaPedidosSelecionados
                         Sql = Sql & " StatusPedido, NumNota, Volume,Descrição,Descrição2,Chave,Motivo,cancelado)"
                         Sql = Sql & " values(" & UltimoPedido1 & "," & MaxLan & ",'" & ListaPedidos(k).produto & "',' '," _
                                     & ListaPedidos(k).cliente & "," & ListaPedidos(k).vendedor & ",'" _
-                                    & ListaPedidos(k).qte & "','" & ListaPedidos(k).valor.ToString.Replace(",", ".") & "','" & ListaPedidos(k).desconto.ToString.Replace(",", ".") & "','0','" & ListaPedidos(k).custo.ToString.Replace(",", ".") & "','" & ListaPedidos(k).data & "',"
+                                    & ListaPedidos(k).qte.ToString.Replace(",", ".") & "','" & ListaPedidos(k).valor.ToString.Replace(",", ".") & "','" & ListaPedidos(k).desconto.ToString.Replace(",", ".") & "','0','" & ListaPedidos(k).custo.ToString.Replace(",", ".") & "','" & ListaPedidos(k).data & "',"
                         Sql = Sql & ListaPedidos(k).Pagto & ",'" & ListaPedidos(k).Operação & "','" & ListaPedidos(k).status & "','" & ListaPedidos(k).hora & "',?,"
                         Sql = Sql & ListaPedidos(k).Transporte & "," & ListaPedidos(k).Condição & ",?,' ','" & ListaPedidos(k).flag & "','0','"
                         Sql = Sql & ListaPedidos(k).PerIcms.ToString.Replace(",", ".") & "','" & ListaPedidos(k).ValIcms.ToString.Replace(",", ".") & "','" & ListaPedidos(k).PerIpi.ToString.Replace(",", ".") & "','" & ListaPedidos(k).ValIpi.ToString.Replace(",", ".") & "','0','"
@@ -144,6 +145,7 @@ Public Class cProcessaPedidosSelecionados
 
         If ListaPedidos Is Nothing Then
             MsgBox("Erro verificando número do pedido no agrupamento (totalizando): " & maiorNumPed, MsgBoxStyle.Critical)
+            wErro = True
             Exit Sub
         End If
         If TipoBcoDados = "SQL" Then
@@ -153,7 +155,7 @@ Public Class cProcessaPedidosSelecionados
             Sql = Sql & " StatusPedido, NumNota, Volume,Descrição,Descrição2,Chave,Motivo,cancelado)"
             Sql = Sql & " values(" & UltimoPedido1 & "," & 0 & ",'" & ListaPedidos(0).produto & "',' '," _
                         & ListaPedidos(0).cliente & "," & ListaPedidos(0).vendedor & ",'" _
-                        & QteTotal & "','" & ValorPedido.ToString.Replace(",", ".") & "','" & ListaPedidos(0).desconto.ToString.Replace(",", ".") & "','0','" & ListaPedidos(0).custo.ToString.Replace(",", ".") & "','" & ListaPedidos(0).data & "',"
+                        & QteTotal.ToString.Replace(",", ".") & "','" & ValorPedido.ToString.Replace(",", ".") & "','" & ListaPedidos(0).desconto.ToString.Replace(",", ".") & "','0','" & ListaPedidos(0).custo.ToString.Replace(",", ".") & "','" & ListaPedidos(0).data & "',"
             Sql = Sql & ListaPedidos(0).Pagto & ",'" & ListaPedidos(0).Operação & "','" & ListaPedidos(0).status & "','" & ListaPedidos(0).hora & "',?,"
             Sql = Sql & ListaPedidos(0).Transporte & "," & ListaPedidos(0).Condição & ",?,' ','" & ListaPedidos(0).flag & "','0','"
             Sql = Sql & ListaPedidos(0).PerIcms.ToString.Replace(",", ".") & "','" & ListaPedidos(0).ValIcms.ToString.Replace(",", ".") & "','" & ListaPedidos(0).PerIpi.ToString.Replace(",", ".") & "','" & ListaPedidos(0).ValIpi.ToString.Replace(",", ".") & "','0','"
@@ -185,6 +187,7 @@ Public Class cProcessaPedidosSelecionados
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox("Erro ao criar header do pedido: " & ex.Message, MsgBoxStyle.Information)
+            wErro = True
             MeuLog.log(String.Format(Now & " - " & "Erro ao criar header do pedido agrupado : " & Err.Description), App_Path() & "LogPedidos.dat")
         End Try
 

@@ -83,6 +83,26 @@ Public Class OutrasTelasTests
     End Sub
 
     <Fact>
+    Public Sub PedidoSemItensNãoDeixaApagarOsAgrupados()
+        Dim tela = Abrir()
+        PedidoGravado(1, 0D, "", "A1", 2D, 10D)
+        PedidoGravado(2, 0D, "")
+        Gravar("update status set PedidoVenda = 2")
+        EscreveIni("Pedido", "ExcluirPedidosAgrupados", "S")
+        QuandoAbrir(Of FrmAgrupar)(Sub(f)
+                                  For Each número In {"1", "2"}
+                                      f.NúmeroPedido.Text = número
+                                      f.Button1.PerformClick()
+                                  Next
+                                  f.Button2.PerformClick()
+                              End Sub)
+        Disparar(tela.Label34, "OnClick", EventArgs.Empty)
+
+        Assert.Equal("Erro inserindo itens do pedido: 2 no agrupamento.", Mensagens(0))
+        Assert.NotNull(New BLL.Pedidos().ConsultarItensdoPedidolançamento("1"))
+    End Sub
+
+    <Fact>
     Public Sub FreteEscolhidoEntraNoPedido()
         Dim tela = Abrir()
         PedidoGravado(1, 12.5D, "2", "A1", 2D, 10D, "B2", 1D, 30D)
