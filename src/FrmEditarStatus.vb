@@ -21,6 +21,7 @@ Public Class FrmEditarStatus
 
     Private Sub BtnFechar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnFechar.Click
         txtCodigo.Text = ""
+        txtCodigo.Enabled = True
         txtStatus.Text = ""
 
         Me.Close()
@@ -164,6 +165,7 @@ Public Class FrmEditarStatus
         If salvo Then
             MsgBox("Registro salvo com sucesso.")
             txtCodigo.Text = ""
+            txtCodigo.Enabled = True
             txtStatus.Text = ""
             CarregarGrid()
         Else

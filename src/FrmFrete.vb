@@ -27,7 +27,7 @@ Public Class FrmFrete
 
     Private Sub txtFrete_KeyDown(sender As Object, e As KeyEventArgs) Handles txtFrete.KeyDown
         If e.KeyCode = Keys.Enter Then
-            txtFrete.Text = FormatNumber(txtFrete.Text, 2)
+            If IsNumeric(txtFrete.Text) Then txtFrete.Text = FormatNumber(txtFrete.Text, 2)
             ' The tab order is txtFrete, txtPeso, txtVolume, then Button1.
             SendKeys.Send("{TAB}")
         End If
@@ -37,7 +37,7 @@ Public Class FrmFrete
     Private Sub txtPeso_KeyDown(sender As Object, e As KeyEventArgs) Handles txtPeso.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' Weight keeps three decimals, so 2.5 shows as 2.500 in the current culture's format.
-            txtPeso.Text = FormatNumber(txtPeso.Text, 3)
+            If IsNumeric(txtPeso.Text) Then txtPeso.Text = FormatNumber(txtPeso.Text, 3)
             SendKeys.Send("{TAB}")
         End If
     End Sub
@@ -47,7 +47,7 @@ Public Class FrmFrete
 
     Private Sub txtVolume_KeyDown(sender As Object, e As KeyEventArgs) Handles txtVolume.KeyDown
         If e.KeyCode = Keys.Enter Then
-            txtVolume.Text = FormatNumber(txtVolume.Text, 0)
+            If IsNumeric(txtVolume.Text) Then txtVolume.Text = FormatNumber(txtVolume.Text, 0)
             SendKeys.Send("{TAB}")
         End If
     End Sub

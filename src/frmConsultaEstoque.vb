@@ -65,6 +65,8 @@ Public Class FrmConsultaEstoque
                         ' An open or query failure shows a message and leaves that branch out of
                         ' the grid; the loop goes on to the next branch.
                         MsgBox("Filial: " & Listadeempresas(i).Fantasia & " não esta on-Line.", vbCritical)
+                    Finally
+                        ConexaoSQL.Close()
                     End Try
                 Catch ex As Exception
                     MsgBox("Não foi possível consultar Filial: " & Listadeempresas(i).Fantasia & " " & Err.Description)

@@ -38,10 +38,12 @@ Public Class OutrasTelasTests
     <Fact>
     Public Sub StatusNovoEUmRenomeado()
         Dim tela = Abrir()
+        Dim códigoDigitável As Boolean
         QuandoAbrir(Of FrmEditarStatus)(Sub(f)
                                        f.BtnNovo.PerformClick()
                                        f.txtStatus.Text = "AGUARDANDO CLIENTE"
                                        f.BtnSalvar.PerformClick()
+                                       códigoDigitável = f.txtCodigo.Enabled
                                        ' Row 2 of the list is 02 SEPARADO.
                                        Disparar(f.DataGridView1, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, 2))
                                        f.txtStatus.Text = "SEPARADO PARCIAL"
@@ -54,6 +56,7 @@ Public Class OutrasTelasTests
         Assert.Equal("AGUARDANDO CLIENTE", status.ConsultarStatusPorCodigo("06").Status)
         Assert.Equal("SEPARADO PARCIAL", status.ConsultarStatusPorCodigo("02").Status)
         Assert.Equal({"Registro salvo com sucesso.", "Registro salvo com sucesso."}, Mensagens)
+        Assert.True(códigoDigitável)
     End Sub
 
     <Fact>
@@ -100,6 +103,20 @@ Public Class OutrasTelasTests
 
         Assert.Equal("Erro inserindo itens do pedido: 2 no agrupamento.", Mensagens(0))
         Assert.NotNull(New BLL.Pedidos().ConsultarItensdoPedidolançamento("1"))
+    End Sub
+
+    ''' <summary>Enter formats a number and passes over a box left empty.</summary>
+    <Fact>
+    Public Sub FreteEmLoteComCaixaVazia()
+        Dim frete = Global.Pedidos.My.MyProject.Forms.FrmFrete
+        frete.Show()
+        frete.txtFrete.Text = ""
+        Disparar(frete.txtFrete, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        frete.txtPeso.Text = "2,5"
+        Disparar(frete.txtPeso, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+
+        Assert.Equal("", frete.txtFrete.Text)
+        Assert.Equal("2,500", frete.txtPeso.Text)
     End Sub
 
     <Fact>
@@ -184,6 +201,9 @@ Public Class OutrasTelasTests
 
         Assert.Equal({"LOJA NORTE: 35", "LOJA SUL: 12", "LOJA LESTE: Não disponível"}, estoques)
         Assert.Equal({"Filial: LOJA OESTE não esta on-Line."}, Mensagens)
+        ' Each branch's database is let go once read.
+        Dim abertos = Process.Start(New ProcessStartInfo("find", "/proc/" & Process.GetCurrentProcess().Id & "/fd -lname *filial*") With {.RedirectStandardOutput = True, .UseShellExecute = False})
+        Assert.Equal("", abertos.StandardOutput.ReadToEnd())
     End Sub
 
     <Fact>
@@ -271,6 +291,7 @@ Public Class OutrasTelasTests
         ConexaoWped.Close()
         With Global.Pedidos.My.MyProject.Forms
             .FrmEditarStatus = Nothing
+            .FrmFrete = Nothing
             .FrmAgrupar = Nothing
             .CalcularFrete = Nothing
             .FrmSelecionaFrete = Nothing
