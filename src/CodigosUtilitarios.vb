@@ -466,8 +466,8 @@ Friend Class CodigosUtilitarios
         cmd = New OleDb.OleDbCommand(Sql, ConexaoWped)
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         If MyDR.Read() Then
-            ' An empty table gives a null sum, and CDbl on it throws here, outside the Try.
-            VALOR_SUBTOTAL = Format(CDbl(MyDR.Item("ValorTotal")), "###,##0.00")
+            ' An empty table gives a null sum, taken as zero.
+            VALOR_SUBTOTAL = Format(CDbl(If(IsDBNull(MyDR.Item("ValorTotal")), 0, MyDR.Item("ValorTotal"))), "###,##0.00")
         End If
 
         Dim QUANTIDADE_RT As Decimal = 0
@@ -509,18 +509,19 @@ Friend Class CodigosUtilitarios
             Loop
 
 
-            ' At this point TOTAL_RT is the last row's unit price, not its total, and the
-            ' overshoot is added to that unit price.
+            ' At this point TOTAL_RT is the last row's unit price, not its total. On an
+            ' overshoot, the last row's amount is rebuilt as unit × qte plus the overshoot, then
+            ' divided back by qte.
             If DESCONTO_RATEIO < TotalDescontoRT Then
-                TOTAL_RT = FormatNumber(TOTAL_RT + (TotalDescontoRT - DESCONTO_RATEIO), 2, , , ) 'entra com total e sai com valor
-                MySql = "update " & AbaTabelaPedido & " set desconto = '0', valor ='" & TOTAL_RT & "', Total = '" & TOTAL_RT * QUANTIDADE_RT & "'  where produto ='" & Replace(ProdutoRT, "'", "''") & "' and lançamento =" & Contador & ""
+                ws_valorAux = FormatNumber(TOTAL_RT * QUANTIDADE_RT + (TotalDescontoRT - DESCONTO_RATEIO), 2, , , )
+                MySql = "update " & AbaTabelaPedido & " set desconto = '0', valor ='" & FormatNumber(ws_valorAux / QUANTIDADE_RT, 2, , , ) & "', Total = '" & ws_valorAux & "'  where produto ='" & Replace(ProdutoRT, "'", "''") & "' and lançamento =" & Contador & ""
             End If
 
-            ' On a shortfall, the last row's amount is rebuilt as unit × qte plus the missing
+            ' On a shortfall, the last row's amount is rebuilt as unit × qte less the missing
             ' value, then divided back by qte. Example: unit 15.83, qte 3 and 0.01 missing give a
-            ' Total of 47.50 and a unit price of 15.83.
+            ' Total of 47.48 and a unit price of 15.83.
             If DESCONTO_RATEIO > TotalDescontoRT Then
-                ws_valorAux = FormatNumber(TOTAL_RT * QUANTIDADE_RT + (DESCONTO_RATEIO - TotalDescontoRT), 2, , , )
+                ws_valorAux = FormatNumber(TOTAL_RT * QUANTIDADE_RT - (DESCONTO_RATEIO - TotalDescontoRT), 2, , , )
                 MySql = "update " & AbaTabelaPedido & " set desconto = '0', valor ='" & FormatNumber(ws_valorAux / QUANTIDADE_RT, 2, , , ) & "', Total = '" & ws_valorAux & "'  where produto ='" & Replace(ProdutoRT, "'", "''") & "' and lançamento =" & Contador & ""
             End If
 
@@ -579,7 +580,7 @@ Friend Class CodigosUtilitarios
         cmd = New OleDb.OleDbCommand(Sql, ConexaoWped)
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         If MyDR.Read() Then
-            VALOR_SUBTOTAL = Format(CDbl(MyDR.Item("ValorTotal")), "###,##0.00")
+            VALOR_SUBTOTAL = Format(CDbl(If(IsDBNull(MyDR.Item("ValorTotal")), 0, MyDR.Item("ValorTotal"))), "###,##0.00")
         End If
 
         'Carrega DataReader com SELECT e Executa
@@ -604,6 +605,7 @@ Friend Class CodigosUtilitarios
                 'FaZ o porcentual de desconto
                 If vlTotalAux > vlMaxDesconto Then
                     vlUnitario = vlUnitario - ((vlTotalAux - vlMaxDesconto) / MyDR("qte"))
+                    vlTotalAux = vlMaxDesconto
                 End If
 
                 'Rateio

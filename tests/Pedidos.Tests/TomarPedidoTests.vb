@@ -136,6 +136,31 @@ Public Class TomarPedidoTests
         Assert.Equal("1,36", tela.lblDescontoTB1.Text)
     End Sub
 
+    ''' <summary>
+    ''' [Pedido] rateardesconto=S: the discount goes into the items' prices; the cent that the rounded
+    ''' shares miss or pass goes to the last item's total. An empty order has nothing to spread.
+    ''' </summary>
+    <Fact>
+    Public Sub DescontoRateadoNosItens()
+        RatearDescontoINI = "S"
+        Digitar(tela.txtDescValorTB1, "1")
+        Assert.Equal("0,00", tela.lblTotalPedido.Text)
+
+        ' Shares 0,30 + 0,11 + 0,60 = 1,01 of 42,00.
+        Item("P1", "1")
+        Item("P3", "1")
+        Item("P2", "5")
+        Digitar(tela.txtDescValorTB1, "1")
+        Assert.Equal("41,00", tela.lblTotalPedido.Text)
+
+        ' Shares 0,72 + 0,14 + 0,13 = 0,99 of 34,50.
+        tela.btnLimpar.PerformClick()
+        Itens()
+        Item("P3", "1")
+        Digitar(tela.txtDescValorTB1, "1")
+        Assert.Equal("33,50", tela.lblTotalPedido.Text)
+    End Sub
+
     ''' <summary>[Pedido] DescontoMaximo=10 (%): above it only the supervisor's password (SenhaDesconto=1234).</summary>
     <Fact>
     Public Sub DescontoAcimaDoLimiteSóComASenha()
