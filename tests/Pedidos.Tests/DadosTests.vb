@@ -23,6 +23,16 @@ Public Class DadosTests
     End Sub
 
     <Fact>
+    Public Sub ClienteEmConsignaçãoCompraPelaPromoção()
+        Gravar("insert into situação (sit_codigo, sit_descrição) values (?, ?)", 11, "Consignação")
+        Situação = 11
+
+        CodigosUtilitarios.VerificaSituacaoCliente("1")
+
+        Assert.Equal("Promoção", SitCliente)
+    End Sub
+
+    <Fact>
     Public Sub ProdutoPorCódigo()
         Gravar("insert into produtos (estoque_codigo, estoque_descrição, estoque_unidade, entradas, saídas) values (?, ?, ?, ?, ?)", "00123", "PARAFUSO", "UN", 10D, 3.5D)
 
