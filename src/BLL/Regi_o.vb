@@ -6,9 +6,10 @@ Public Class Região
     End Function
 
     ''' <summary>
-    ''' Both region lookups take a Double and return Object for callers to cast.
+    ''' The code lookup takes a Double and the description lookup a text; both return Object for
+    ''' callers to cast.
     ''' </summary>
-    Public Function ConsultarRegiãoPorDescrição(DescriçãoDaRegião As Double) As Object
+    Public Function ConsultarRegiãoPorDescrição(DescriçãoDaRegião As String) As Object
         Return DAORegião.consultarRegiãoPorDescricao(DescriçãoDaRegião)
     End Function
 End Class

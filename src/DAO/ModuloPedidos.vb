@@ -372,8 +372,8 @@ End Class
 Public Class Endereços
     Function consultarEndereçoPorCódigo(ByVal códigodoCliente As String, ByVal código As String) As Object
         ' Matches every address of the customer whose codigo is at least the given value. Only the
-        ' first row the reader returns is mapped.
-        MySql = "select * from Enderecos where codcli= ? and codigo>= ?"
+        ' first row, the lowest such codigo, is mapped.
+        MySql = "select * from Enderecos where codcli= ? and codigo>= ? order by codigo"
         ' Arguments must stay in placeholder order: codcli first, then codigo.
         Return Consultar(MySql, códigodoCliente, código)
     End Function
@@ -397,6 +397,10 @@ Public Class Endereços
         Catch ex As Exception
             MsgBox("Erro: " & Err.Description)
             Return Nothing
+        Finally
+            If ConexaoGarmevio.State = ConnectionState.Open Then
+                ConexaoGarmevio.Close()
+            End If
         End Try
 
     End Function

@@ -16,20 +16,23 @@ Namespace DAO
 
         End Function
 
-        Function consultarRegiãoPorDescricao(DescriçãodaRegião As Double)
+        Function consultarRegiãoPorDescricao(DescriçãodaRegião As String)
 
-            MySql = "select * from Regiao where descricao =" & DescriçãodaRegião
-            Return Consultar(MySql)
+            MySql = "select * from Regiao where descricao = ?"
+            Return Consultar(MySql, DescriçãodaRegião)
         End Function
 
         ''' <summary>
-        ''' Takes a complete SQL text with no parameters and maps only the first row. On error a
-        ''' message box appears and Nothing is returned, just as when nothing matches.
+        ''' Takes a SQL text and the values of its ? placeholders in order, and maps only the first
+        ''' row. On error a message box appears and Nothing is returned, just as when nothing matches.
         ''' </summary>
-        Private Function Consultar(mysql As String)
+        Private Function Consultar(mysql As String, ParamArray valores() As Object)
 
             ConexaoGarmevio = New OleDbConnection(ConnectionString)
             cmd = New OleDbCommand(mysql, ConexaoGarmevio)
+            For Each valor As Object In valores
+                cmd.Parameters.AddWithValue("?", If(valor, ""))
+            Next
 
             Try
                 cmd.Connection.Open()

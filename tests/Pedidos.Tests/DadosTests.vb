@@ -23,6 +23,23 @@ Public Class DadosTests
     End Sub
 
     <Fact>
+    Public Sub EndereçoPeloSeuCódigo()
+        Gravar("insert into enderecos (codcli, codigo, rua) values (?, ?, ?)", 15, 2, "RUA B")
+        Gravar("insert into enderecos (codcli, codigo, rua) values (?, ?, ?)", 15, 1, "RUA A")
+
+        Assert.Equal("RUA A", New BLL.Endereços().ConsultarEndereçoPorCódigo("15", "1").Rua)
+        Assert.Equal(ConnectionState.Closed, ConexaoGarmevio.State)
+        Assert.Equal("RUA B", New BLL.Endereços().ConsultarEndereçoPorCódigo("15", "2").Rua)
+    End Sub
+
+    <Fact>
+    Public Sub RegiãoPelaDescrição()
+        Gravar("insert into Regiao (codigo, descricao) values (?, ?)", 3, "SUL")
+
+        Assert.Equal(3, New BLL.Região().ConsultarRegiãoPorDescrição("SUL").codigo)
+    End Sub
+
+    <Fact>
     Public Sub ClienteEmConsignaçãoCompraPelaPromoção()
         Gravar("insert into situação (sit_codigo, sit_descrição) values (?, ?)", 11, "Consignação")
         Situação = 11
