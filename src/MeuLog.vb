@@ -10,7 +10,7 @@ Public Class MeuLog
         If File.Exists(nomearquivo) Then
             arq = File.AppendText(nomearquivo)
         Else
-            If Directory.Exists(Path.GetDirectoryName(nomearquivo)) Then
+            If Directory.Exists(Path.GetDirectoryName(Path.GetFullPath(nomearquivo))) Then
                 arq = File.CreateText(nomearquivo)
             Else
                 ' Relative name, so the fallback file lands in the process's current directory.
