@@ -141,7 +141,7 @@ Partial Public Class frmProcurarPedido
                 If TipoBcoDados = "SQL" Then
 
 
-                    Sql = "SELECT top " & QuantidadeTop() & " pedidos.número As Pedido, clientes.razaosocial As Cliente, pedidos.cliente As Código, vendedores.nome As Vendedor,"
+                    Sql = "SELECT " & filtroPedidos & " pedidos.número As Pedido, clientes.razaosocial As Cliente, pedidos.cliente As Código, vendedores.nome As Vendedor,"
                     Sql = Sql & " convert(decimal(15,2),pedidos.valor)  As [Valor],  convert(varchar(10), pedidos.data, 103) As [Data] ,SeuPedido as [Pedido Cliente], statusPedido as ST,StatusPedido.Status,NumNota as NFe,"
                     Sql = Sql & " Emissão,Orçamento,TipoPedido.Tipo,Transportadora.empresa As Transporte "
                     Sql = Sql & ", Correio As Rastreio,Volume, PesoBruto As [Peso Total],"
@@ -153,7 +153,7 @@ Partial Public Class frmProcurarPedido
                     Sql = Sql & ClassifiPedido
 
                 Else
-                    Sql = "SELECT top " & QuantidadeTop() & " pedidos.número As Pedido, clientes.razaosocial As Cliente, pedidos.cliente As Código, vendedores.nome As Vendedor,"
+                    Sql = "SELECT " & filtroPedidos & " pedidos.número As Pedido, clientes.razaosocial As Cliente, pedidos.cliente As Código, vendedores.nome As Vendedor,"
                     Sql = Sql & " format(pedidos.valor,'###,##0.00') As [Valor], pedidos.data As [Data] ,SeuPedido as [Pedido Cliente], statusPedido as ST,StatusPedido.Status,NumNota as NFe,"
                     Sql = Sql & " Emissão,Orçamento,TipoPedido.Tipo,Transportadora.empresa As Transporte "
                     Sql = Sql & ", Correio As Rastreio,Volume, PesoBruto As [Peso Total],"

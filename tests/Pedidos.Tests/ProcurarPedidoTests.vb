@@ -331,6 +331,10 @@ Public Class ProcurarPedidoTests
         f.BotãoFiltrar.PerformClick()
         Assert.Equal({p2, p1}, Listados())
         Assert.Equal("PAC", f.DataGridProcuraPed.Rows(0).Cells("Transporte").Value)
+        ' The limit's blank entry: no limit.
+        f.ComboFiltro.Text = " "
+        f.BotãoFiltrar.PerformClick()
+        Assert.Equal({p2, p1}, Listados())
 
         f.cboxFiltroClass.SelectedItem = "Tipo"
         f.ComboProcura.Text = "NORMAL"
