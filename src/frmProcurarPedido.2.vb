@@ -198,10 +198,10 @@ Partial Public Class frmProcurarPedido
         Select Case cboxFiltroClass.Text
 
             ' This case is a whole query rather than a fragment, and it becomes Sql itself. Only
-            ' the start date is applied.
+            ' the start date is applied, written as each database reads a date (as below).
             Case "Pedidos sem lançamento zero"
                 ClassifiPedido = " SELECT DISTINCT p.número FROM pedidos p WHERE p.número NOT IN (SELECT número " &
-                             " FROM pedidos    WHERE lançamento = 0) AND p.data >= '" & dtDataInicialFiltro.Text & "'"
+                             " FROM pedidos    WHERE lançamento = 0) AND p.data >= " & If(TipoBcoDados = "SQL", "'" & ConverteDataSQL(dtDataInicialFiltro.Text) & "'", "#" & Format(CDate(dtDataInicialFiltro.Text), "MM/dd/yyyy") & "#")
 
 
             Case "Pedido"
@@ -221,7 +221,12 @@ Partial Public Class frmProcurarPedido
             Case "Faturados"
                 ClassifiPedido = " and Pedidos.numnota <> ''    "
             Case "Faturamento Mínimo"
-                ClassifiPedido = "   AND INT (statusPedido) < 3  AND INT (pedidos.valor) < 100 and numnota is null "
+                If TipoBcoDados = "SQL" Then
+                    ' SQL Server has no INT(): a conversion and FLOOR take the whole part.
+                    ClassifiPedido = "   AND CONVERT(int, statusPedido) < 3  AND FLOOR(pedidos.valor) < 100 and numnota is null "
+                Else
+                    ClassifiPedido = "   AND INT (statusPedido) < 3  AND INT (pedidos.valor) < 100 and numnota is null "
+                End If
             Case "Não Faturados"
                 ClassifiPedido = "  and Pedidos.numnota is null  "
             Case "Roteiro"

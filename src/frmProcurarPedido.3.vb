@@ -241,7 +241,12 @@ Partial Public Class frmProcurarPedido
             Case "Nome Cliente"
                 FiltroOrçamento = " and clientes.razaosocial like '%" & Replace(txtFiltroProcura.Text, "'", "''") & "%'"
             Case "Data"
-                FiltroOrçamento = " and orçamentos.data >=#" & Format(CDate(dtDataInicialFiltro.Text), "MM/dd/yyyy") & "# and orçamentos.data <= #" & Format(CDate(dtDataFinalFiltro.Text), "MM/dd/yyyy") & "#"
+                ' Dates as the query of each database writes them (chamaDataGridViewOrçamentos).
+                If TipoBcoDados = "SQL" Then
+                    FiltroOrçamento = " and orçamentos.data >='" & ConverteDataSQL(dtDataInicialFiltro.Text) & "' and orçamentos.data <= '" & ConverteDataSQL(dtDataFinalFiltro.Text) & "'"
+                Else
+                    FiltroOrçamento = " and orçamentos.data >=#" & Format(CDate(dtDataInicialFiltro.Text), "MM/dd/yyyy") & "# and orçamentos.data <= #" & Format(CDate(dtDataFinalFiltro.Text), "MM/dd/yyyy") & "#"
+                End If
             Case ""
                 FiltroOrçamento = ""
         End Select
