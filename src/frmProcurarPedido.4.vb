@@ -120,26 +120,26 @@ Partial Public Class frmProcurarPedido
 
         'cria uma nova mensagem de email.
         Dim Mensagem As New MailMessage
-        'define o destinatário(s)
-        Mensagem.To.Add(vDestinatario)
-
-        ' The blind copy is added only when the Copia entry is non-blank, and it must hold a
-        ' single address.
-        If Trim(Fu_le_Meuini("pedido", "Copia", 100)) <> "" Then
-            Mensagem.Bcc.Add(New MailAddress(Fu_le_Meuini("pedido", "Copia", 300).Trim)) 'Envia uma copia para o administrador 
-
-        End If
-        Mensagem.From = New MailAddress(_Email)
-        Mensagem.IsBodyHtml = False
-
-        'define o assunto
-        Mensagem.Subject = vAssunto
-        'define o corpo do email
-        Mensagem.Body = vCorpo
-
-        ' Only the connection setup and the send are guarded here. An invalid recipient, copy or
-        ' sender address raises an error above this point, outside this handler.
+        ' The addresses are set inside the Try, so an invalid recipient, copy or sender address is
+        ' reported like a failed send.
         Try
+            'define o destinatário(s)
+            Mensagem.To.Add(vDestinatario)
+
+            ' The blind copy is added only when the Copia entry is non-blank, and it must hold a
+            ' single address.
+            If Trim(Fu_le_Meuini("pedido", "Copia", 100)) <> "" Then
+                Mensagem.Bcc.Add(New MailAddress(Fu_le_Meuini("pedido", "Copia", 300).Trim)) 'Envia uma copia para o administrador 
+
+            End If
+            Mensagem.From = New MailAddress(_Email)
+            Mensagem.IsBodyHtml = False
+
+            'define o assunto
+            Mensagem.Subject = vAssunto
+            'define o corpo do email
+            Mensagem.Body = vCorpo
+
             'cria uma conexão smtp com o servidor especificado.
             Dim SMTPConexao As New SmtpClient(_SMTP)
             'cria uma credencial para ser utilizada pela conexao

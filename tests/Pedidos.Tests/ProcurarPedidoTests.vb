@@ -411,6 +411,20 @@ Public Class ProcurarPedidoTests
         Assert.Contains("Informamos que o seu pedido " & p1 & ", encontra-se: EM ABERTO", recebida.Result)
     End Sub
 
+    <Fact>
+    Public Sub EmailMalFormadoÉAvisadoEOEnvioTermina()
+        Gravar("UPDATE clientes SET email = 'ana.exemplo.com' WHERE codigocliente = 1")
+        Dim p1 = Salvar(1, "P1", 2, 12.5)
+        Dim f = AbrirProcura()
+        f.BotãoFiltrar.PerformClick()
+        Selecionar(p1)
+        f.BtEnviarEmail.PerformClick()
+
+        Assert.StartsWith("Erro enviando e-mail para o pedido: " & p1, Mensagens(2))
+        Assert.Equal("Operação concluída, foram enviados 0 registros.", Mensagens.Last)
+        Assert.Equal(Cursors.Default, f.Cursor)
+    End Sub
+
     ''' <summary>Speaks just enough SMTP to take one message: returns its headers and its text (base64 decoded).</summary>
     Private Shared Function ReceberMensagem(servidor As TcpListener) As String
         Dim mensagem As New List(Of String)
