@@ -19,8 +19,12 @@ Partial Public Class frmProcurarPedido
 
         Me.Cursor = Cursors.WaitCursor
         ' The counter is read and advanced here, before any row is written, so every click uses a
-        ' new quotation number even if the export stops later.
+        ' new quotation number even if the export stops later. Without a number nothing is written.
         VerificarCotação()
+        If ws_erro = "1" Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
 
         Dim l_excel = New Microsoft.Office.Interop.Excel.Application
         l_excel.Visible = False
@@ -67,9 +71,11 @@ Partial Public Class frmProcurarPedido
             If DataGridProcuraPed.Rows(row.Index).Selected = True Then
                 Pedidos = Opedidos.ConsultarPedidoItens(DataGridProcuraPed.Rows(row.Index).Cells("pedido").Value)
                 ' A missing order or product leaves the method before SaveAs, so no file is
-                ' written for that click.
+                ' written for that click; Excel is ended first.
                 If Pedidos Is Nothing Then
                     MsgBox("Pedido não localizado: " & DataGridProcuraPed.Rows(row.Index).Cells("pedido").Value, vbCritical)
+                    l_excel.Quit()
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 End If
 
@@ -78,6 +84,8 @@ Partial Public Class frmProcurarPedido
                     Produtos = OProdutos.ConsultarProdutoPorCódigo(Pedidos(n).produto)
                     If Produtos Is Nothing Then
                         MsgBox("Produto: " & Pedidos(n).produto & " não encontrado.", vbCritical)
+                        l_excel.Quit()
+                        Me.Cursor = Cursors.Default
                         Exit Sub
                     End If
 
@@ -135,13 +143,16 @@ Partial Public Class frmProcurarPedido
 
             WB.Close()
         Catch ex As Exception
+            ' A failed save shows the error alone and ends Excel.
             MsgBox("Erro: " & Err.Description, vbOKOnly)
+            l_excel.Quit()
+            Me.Cursor = Cursors.Default
+            Exit Sub
         End Try
 
         MsgBox("Operação concluída.", MsgBoxStyle.Information)
 
-        ' The file is opened only if it exists on disk, so a failed save shows the error above and
-        ' opens nothing.
+        ' The file is opened only if it exists on disk.
         If File.Exists(l_x) Then
             Try
                 Process.Start(l_x)
@@ -149,6 +160,8 @@ Partial Public Class frmProcurarPedido
                 MsgBox("Arquivo não localizado.", MsgBoxStyle.Critical)
             End Try
         End If
+        ' The workbook is already closed, so Quit ends the hidden Excel instance.
+        l_excel.Quit()
         Me.Cursor = Cursors.Default
 
     End Sub

@@ -78,10 +78,13 @@ Partial Public Class frmProcurarPedido
         For Each rowselect As DataGridViewRow In DataGridProcuraPed.Rows
             If DataGridProcuraPed.Rows(rowselect.Index).Selected = True Then
                 cliente = oCliente.ConsultarClientePorCódigo(DataGridProcuraPed.Rows(rowselect.Index).Cells("código").Value)
-                ' This only warns and carries on. A missing client fails later, when its Sobrenome
-                ' and CodigoCliente are read.
+                ' The client's Sobrenome and CodigoCliente are written below, so a missing client
+                ' ends the export, as a missing order or product does, and Excel with it.
                 If cliente Is Nothing Then
                     MsgBox("Erro na leitura do cliente.", vbCritical)
+                    oApp.Quit()
+                    Cursor = Cursors.Default
+                    Exit Sub
                 End If
 
 
@@ -91,7 +94,9 @@ Partial Public Class frmProcurarPedido
                 If Pedidos Is Nothing Then
                     MsgBox("Pedido não localizado: " & DataGridProcuraPed.Rows(rowselect.Index).Cells("pedido").Value,
                            vbCritical)
-                    ' Leaving here skips the save and the Quit below, so no file is written.
+                    ' Leaving here skips the save, so no file is written.
+                    oApp.Quit()
+                    Cursor = Cursors.Default
                     Exit Sub
                 Else
                     ' varre para verificar se existe frete, e somar os demais itens do pedido
@@ -99,6 +104,8 @@ Partial Public Class frmProcurarPedido
                         Produtos = oProdutos.ConsultarProdutoPorCódigo(Pedidos.Item(x).produto)
                         If Produtos Is Nothing Then
                             MsgBox("Produto: " & Pedidos.Item(x).produto & " não encontrado.", vbCritical)
+                            oApp.Quit()
+                            Cursor = Cursors.Default
                             Exit Sub
                         End If
                         If Produtos.estoque_descrição.ToUpper = "FRETE" Then
@@ -115,6 +122,8 @@ Partial Public Class frmProcurarPedido
                         Produtos = oProdutos.ConsultarProdutoPorCódigo(Pedidos.Item(x).produto)
                         If Produtos Is Nothing Then
                             MsgBox("Produto: " & Pedidos.Item(x).produto & " não encontrado.", vbCritical)
+                            oApp.Quit()
+                            Cursor = Cursors.Default
                             Exit Sub
                         End If
 
@@ -299,12 +308,13 @@ Partial Public Class frmProcurarPedido
             oWkBk.SaveAs(cNomeCotaCliente)
             oWkBk.Close()    'fecha
         Catch ex As Exception
-            ' A failed save only shows a message; the flow continues.
+            ' A failed save shows the error alone and ends Excel.
             MsgBox("Erro: " & Err.Description)
+            oApp.Quit()
+            Cursor = Cursors.Default
+            Exit Sub
         End Try
 
-        ' This is shown even when the save failed. The existence check below decides whether
-        ' anything is opened.
         MsgBox("Operação concluída.", MsgBoxStyle.Information)
 
         ' If the name was never assigned, File.Exists returns False and nothing is opened.

@@ -56,18 +56,28 @@ Partial Public Class frmProcurarPedido
         For Each row As DataGridViewRow In DataGridProcuraPed.Rows
             If DataGridProcuraPed.Rows(row.Index).Selected Then
                 cliente = oCliente.ConsultarClientePorCódigo(CStr(DataGridProcuraPed.Rows(row.Index).Cells("código").Value))
+                ' The client's name and the address's state are written on every line, so either
+                ' missing ends the export, as a missing order or product does, and Excel with it.
                 If cliente Is Nothing Then
                     MsgBox("Erro na leitura do cliente.", MsgBoxStyle.Critical)
+                    xlApp.Quit()
+                    Me.Cursor = Cursors.Default
+                    Exit Sub
                 End If
 
                 Endereço = oEndereço.ConsultarEndereçoPorCódigo(CStr(DataGridProcuraPed.Rows(row.Index).Cells("código").Value), CStr(1))
                 If Endereço Is Nothing Then
                     MsgBox("Erro na leitura do endereço do cliente.", MsgBoxStyle.Critical)
+                    xlApp.Quit()
+                    Me.Cursor = Cursors.Default
+                    Exit Sub
                 End If
 
                 Pedidos = Opedidos.ConsultarPedidoItens(CStr(DataGridProcuraPed.Rows(row.Index).Cells("pedido").Value))
                 If Pedidos Is Nothing Then
                     MsgBox("Pedido não localizado: " & DataGridProcuraPed.Rows(row.Index).Cells("pedido").Value, MsgBoxStyle.Critical)
+                    xlApp.Quit()
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 End If
 
@@ -86,6 +96,8 @@ Partial Public Class frmProcurarPedido
                     Produtos = OProdutos.ConsultarProdutoPorCódigo(Pedidos(i).produto)
                     If Produtos Is Nothing Then
                         MsgBox("Produto: " & Pedidos(i).produto & " não encontrado.", MsgBoxStyle.Critical)
+                        xlApp.Quit()
+                        Me.Cursor = Cursors.Default
                         Exit Sub
                     End If
                 Next
@@ -94,6 +106,8 @@ Partial Public Class frmProcurarPedido
                     Produtos = OProdutos.ConsultarProdutoPorCódigo(Pedidos(i).produto)
                     If Produtos Is Nothing Then
                         MsgBox("Produto: " & Pedidos(i).produto & " não encontrado.", MsgBoxStyle.Critical)
+                        xlApp.Quit()
+                        Me.Cursor = Cursors.Default
                         Exit Sub
                     End If
 
@@ -158,7 +172,11 @@ Partial Public Class frmProcurarPedido
             xlWorkBook.SaveAs(arquivo, , , , , , Excel.XlSaveAsAccessMode.xlNoChange)
             xlWorkBook.Close()
         Catch ex As Exception
+            ' A failed save shows the error alone and ends Excel.
             MsgBox("Erro: " & Err.Description, MsgBoxStyle.OkOnly)
+            xlApp.Quit()
+            Me.Cursor = Cursors.Default
+            Exit Sub
         End Try
 
         MsgBox("Operação concluída.", MsgBoxStyle.Information)

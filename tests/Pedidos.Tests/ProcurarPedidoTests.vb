@@ -490,6 +490,40 @@ Public Class ProcurarPedidoTests
         Assert.Equal(" and clientes.regiao = 7  " & período & " and Pedidos.statuspedido = '05'      order by número desc ", ClassifiPedido)
     End Sub
 
+    <Fact>
+    Public Sub ExportaçõesSemEndereçoProdutoPedidoClienteOuNúmeroAvisamEParam()
+        Dim p1 = Salvar(1, "P1", 2, 12.5)
+        Dim f = AbrirProcura()
+        f.BotãoFiltrar.PerformClick()
+        Selecionar(p1)
+        Dim cotação As Action = AddressOf f.Button1.PerformClick
+        Dim pedidos As Action = AddressOf f.ExportarExcelToolStripMenuItem.PerformClick
+        Dim analítico As Action = AddressOf f.ExportarParaExcelAnaliticoToolStripMenuItem.PerformClick
+
+        Exportações("Erro na leitura do endereço do cliente.", analítico)
+        Gravar("INSERT INTO enderecos (codcli, codigo, estado) VALUES (1, 1, 'SP')")
+        Gravar("DELETE FROM produtos WHERE estoque_codigo = 'P1'")
+        Exportações("Produto: P1 não encontrado.", cotação, pedidos, analítico)
+        Gravar("DELETE FROM pedidos")
+        Exportações("Pedido não localizado: " & p1, cotação, pedidos, analítico)
+        Gravar("DELETE FROM clientes")
+        Exportações("Erro na leitura do cliente.", pedidos, analítico)
+        ' No quotation number (the counters row of status): no quotation.
+        Gravar("DELETE FROM status")
+        Exportações("Erro Verificando Último número da cotação em Status.", cotação)
+    End Sub
+
+    ''' <summary>Each export shows this warning alone and stops: the cursor back, no file written.</summary>
+    Private Sub Exportações(aviso As String, ParamArray exportar() As Action)
+        For Each exportação In exportar
+            Mensagens.Clear()
+            exportação()
+            Assert.StartsWith(aviso, Mensagens.Single())
+            Assert.Equal(Cursors.Default, Procura.Cursor)
+            Assert.False(Directory.Exists(App_Path() & "arquivos"))
+        Next
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Soltar(Procura)
         If Directory.Exists(App_Path() & "arquivos") Then Directory.Delete(App_Path() & "arquivos", True)
