@@ -170,7 +170,7 @@ Partial Public Class frmProcurarPedido
         cmd = New OleDbCommand(Sql, Conexao)
         ' Cells(0) of the selected row is taken as the order number, so a current row must exist.
         cmd.Parameters.AddWithValue("?", DataGridProcuraPed.CurrentRow.Cells(0).Value)
-        ' CloseConnection closes Conexao when this reader is closed.
+        ' CloseConnection closes Conexao when this reader is closed, in the Finally below.
         MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
         Try
             If MyDR.Read Then
@@ -182,6 +182,8 @@ Partial Public Class frmProcurarPedido
             End If
         Catch ex As Exception
             MsgBox("erroL490PP " & Err.Description, MsgBoxStyle.OkOnly, "")
+        Finally
+            MyDR.Close()
         End Try
     End Sub
     Public Sub chamaDataGridViewOrçamentos()
@@ -227,6 +229,7 @@ Partial Public Class frmProcurarPedido
             DataGridProcuraPed.CurrentRow.Cells(5).Value = MyDR("situação")
             I += 1
         Loop
+        MyDR.Close()
     End Sub
     ''' <summary>
     ''' Builds the extra WHERE clause from the chosen filter. A filter text not listed here leaves

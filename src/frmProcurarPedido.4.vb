@@ -240,6 +240,8 @@ Partial Public Class frmProcurarPedido
             End If
         Catch ex As Exception
             MsgBox("Erro Durante a Leitura da Tabela Pedidos: " + ex.Message.ToString, MsgBoxStyle.Critical, "Garmevio")
+            Me.Cursor = Cursors.Default
+            Exit Sub
         Finally
             ' The connection is always closed here, even if it was already open before this method
             ' ran.
@@ -323,6 +325,8 @@ Partial Public Class frmProcurarPedido
             End If
         Catch ex As Exception
             MsgBox("Erro Durante a Leitura da Tabela Orça_itens: " + ex.Message.ToString, MsgBoxStyle.Critical, "Garmevio")
+            Me.Cursor = Cursors.Default
+            Exit Sub
         Finally
             Conexao.Close()
         End Try

@@ -96,8 +96,8 @@ Partial Public Class frmProcurarPedido
                             MsgBox("Atenção! verificar código do frete na configuração.", MsgBoxStyle.Critical)
                         End If
 
-                        Lançamento = VerificarLançamento(Lançamento, "pedidos", Item.Cells("Pedido").Value.ToString.Trim)
                         Try
+                            Lançamento = VerificarLançamento(Lançamento, "pedidos", Item.Cells("Pedido").Value.ToString.Trim)
                             ' Apart from número, lançamento, produto and valor, the line gets
                             ' fixed values: cupom '0', cancelado '0' and qte '1'.
                             Sql = " insert into pedidos(número,lançamento,produto,cupom,cancelado,qte,valor) values(" &
@@ -130,7 +130,9 @@ Partial Public Class frmProcurarPedido
     Function VerificarLançamento(campo As String, tabela As String, Número As Double) As Integer
         Sql = "Select max(lançamento) as lançamento from " & tabela & " where número = " & Número
         ' This replaces the shared Conexao, so later commands in the caller run on this new
-        ' connection. The reader closes it when the reader is closed.
+        ' connection. The reader closes it when the reader is closed; the connection replaced (with
+        ' the reader of the previous call) is closed first.
+        Conexao.Close()
         Conexao = New OleDbConnection(ConnectionString)
         If Conexao.State = ConnectionState.Closed Then Conexao.Open()
         Try
@@ -142,7 +144,8 @@ Partial Public Class frmProcurarPedido
                 Return 1
             End If
         Catch EX As Exception
-
+            ' The caller reports the error and inserts no line with lançamento 0.
+            Throw
         End Try
     End Function
 

@@ -86,7 +86,7 @@ Partial Public Class frmProcurarPedido
         If e.KeyCode = Keys.F11 Then
             ' F11 does nothing on an empty grid.
             If DataGridProcuraPed.Rows.Count <> 0 Then
-                If DataGridProcuraPed.Columns.Count = 0 Then
+                If DataGridProcuraPed.CurrentRow Is Nothing Then
                     MsgBox("Selecionar Pedido.")
                     Exit Sub
                 End If
