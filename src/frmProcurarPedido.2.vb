@@ -141,7 +141,7 @@ Partial Public Class frmProcurarPedido
                 If TipoBcoDados = "SQL" Then
 
 
-                    Sql = "SELECT top " & QuantidadeTop() & " pedidos.número As Pedido, clientes.razaosocial As Cliente, pedidos.cliente As Código, vendedores.nome As Vendedor,"
+                    Sql = "SELECT " & filtroPedidos & " pedidos.número As Pedido, clientes.razaosocial As Cliente, pedidos.cliente As Código, vendedores.nome As Vendedor,"
                     Sql = Sql & " convert(decimal(15,2),pedidos.valor)  As [Valor],  convert(varchar(10), pedidos.data, 103) As [Data] ,SeuPedido as [Pedido Cliente], statusPedido as ST,StatusPedido.Status,NumNota as NFe,"
                     Sql = Sql & " Emissão,Orçamento,TipoPedido.Tipo,Transportadora.empresa As Transporte "
                     Sql = Sql & ", Correio As Rastreio,Volume, PesoBruto As [Peso Total],"
@@ -153,7 +153,7 @@ Partial Public Class frmProcurarPedido
                     Sql = Sql & ClassifiPedido
 
                 Else
-                    Sql = "SELECT top " & QuantidadeTop() & " pedidos.número As Pedido, clientes.razaosocial As Cliente, pedidos.cliente As Código, vendedores.nome As Vendedor,"
+                    Sql = "SELECT " & filtroPedidos & " pedidos.número As Pedido, clientes.razaosocial As Cliente, pedidos.cliente As Código, vendedores.nome As Vendedor,"
                     Sql = Sql & " format(pedidos.valor,'###,##0.00') As [Valor], pedidos.data As [Data] ,SeuPedido as [Pedido Cliente], statusPedido as ST,StatusPedido.Status,NumNota as NFe,"
                     Sql = Sql & " Emissão,Orçamento,TipoPedido.Tipo,Transportadora.empresa As Transporte "
                     Sql = Sql & ", Correio As Rastreio,Volume, PesoBruto As [Peso Total],"
@@ -198,10 +198,10 @@ Partial Public Class frmProcurarPedido
         Select Case cboxFiltroClass.Text
 
             ' This case is a whole query rather than a fragment, and it becomes Sql itself. Only
-            ' the start date is applied.
+            ' the start date is applied, written as each database reads a date (as below).
             Case "Pedidos sem lançamento zero"
                 ClassifiPedido = " SELECT DISTINCT p.número FROM pedidos p WHERE p.número NOT IN (SELECT número " &
-                             " FROM pedidos    WHERE lançamento = 0) AND p.data >= '" & dtDataInicialFiltro.Text & "'"
+                             " FROM pedidos    WHERE lançamento = 0) AND p.data >= " & If(TipoBcoDados = "SQL", "'" & ConverteDataSQL(dtDataInicialFiltro.Text) & "'", "#" & Format(CDate(dtDataInicialFiltro.Text), "MM/dd/yyyy") & "#")
 
 
             Case "Pedido"
@@ -221,7 +221,12 @@ Partial Public Class frmProcurarPedido
             Case "Faturados"
                 ClassifiPedido = " and Pedidos.numnota <> ''    "
             Case "Faturamento Mínimo"
-                ClassifiPedido = "   AND INT (statusPedido) < 3  AND INT (pedidos.valor) < 100 and numnota is null "
+                If TipoBcoDados = "SQL" Then
+                    ' SQL Server has no INT(): a conversion and FLOOR take the whole part.
+                    ClassifiPedido = "   AND CONVERT(int, statusPedido) < 3  AND FLOOR(pedidos.valor) < 100 and numnota is null "
+                Else
+                    ClassifiPedido = "   AND INT (statusPedido) < 3  AND INT (pedidos.valor) < 100 and numnota is null "
+                End If
             Case "Não Faturados"
                 ClassifiPedido = "  and Pedidos.numnota is null  "
             Case "Roteiro"

@@ -331,6 +331,10 @@ Public Class ProcurarPedidoTests
         f.BotãoFiltrar.PerformClick()
         Assert.Equal({p2, p1}, Listados())
         Assert.Equal("PAC", f.DataGridProcuraPed.Rows(0).Cells("Transporte").Value)
+        ' The limit's blank entry: no limit.
+        f.ComboFiltro.Text = " "
+        f.BotãoFiltrar.PerformClick()
+        Assert.Equal({p2, p1}, Listados())
 
         f.cboxFiltroClass.SelectedItem = "Tipo"
         f.ComboProcura.Text = "NORMAL"
@@ -407,6 +411,20 @@ Public Class ProcurarPedidoTests
         Assert.Contains("Informamos que o seu pedido " & p1 & ", encontra-se: EM ABERTO", recebida.Result)
     End Sub
 
+    <Fact>
+    Public Sub EmailMalFormadoÉAvisadoEOEnvioTermina()
+        Gravar("UPDATE clientes SET email = 'ana.exemplo.com' WHERE codigocliente = 1")
+        Dim p1 = Salvar(1, "P1", 2, 12.5)
+        Dim f = AbrirProcura()
+        f.BotãoFiltrar.PerformClick()
+        Selecionar(p1)
+        f.BtEnviarEmail.PerformClick()
+
+        Assert.StartsWith("Erro enviando e-mail para o pedido: " & p1, Mensagens(2))
+        Assert.Equal("Operação concluída, foram enviados 0 registros.", Mensagens.Last)
+        Assert.Equal(Cursors.Default, f.Cursor)
+    End Sub
+
     ''' <summary>Speaks just enough SMTP to take one message: returns its headers and its text (base64 decoded).</summary>
     Private Shared Function ReceberMensagem(servidor As TcpListener) As String
         Dim mensagem As New List(Of String)
@@ -470,6 +488,40 @@ Public Class ProcurarPedidoTests
         f.ChamaFiltro()
         Dim período = "  and Pedidos.data >=#" & Format(Today.AddDays(-10), "MM/dd/yyyy") & "# and Pedidos.data <= #" & Format(Today, "MM/dd/yyyy") & "# "
         Assert.Equal(" and clientes.regiao = 7  " & período & " and Pedidos.statuspedido = '05'      order by número desc ", ClassifiPedido)
+    End Sub
+
+    <Fact>
+    Public Sub ExportaçõesSemEndereçoProdutoPedidoClienteOuNúmeroAvisamEParam()
+        Dim p1 = Salvar(1, "P1", 2, 12.5)
+        Dim f = AbrirProcura()
+        f.BotãoFiltrar.PerformClick()
+        Selecionar(p1)
+        Dim cotação As Action = AddressOf f.Button1.PerformClick
+        Dim pedidos As Action = AddressOf f.ExportarExcelToolStripMenuItem.PerformClick
+        Dim analítico As Action = AddressOf f.ExportarParaExcelAnaliticoToolStripMenuItem.PerformClick
+
+        Exportações("Erro na leitura do endereço do cliente.", analítico)
+        Gravar("INSERT INTO enderecos (codcli, codigo, estado) VALUES (1, 1, 'SP')")
+        Gravar("DELETE FROM produtos WHERE estoque_codigo = 'P1'")
+        Exportações("Produto: P1 não encontrado.", cotação, pedidos, analítico)
+        Gravar("DELETE FROM pedidos")
+        Exportações("Pedido não localizado: " & p1, cotação, pedidos, analítico)
+        Gravar("DELETE FROM clientes")
+        Exportações("Erro na leitura do cliente.", pedidos, analítico)
+        ' No quotation number (the counters row of status): no quotation.
+        Gravar("DELETE FROM status")
+        Exportações("Erro Verificando Último número da cotação em Status.", cotação)
+    End Sub
+
+    ''' <summary>Each export shows this warning alone and stops: the cursor back, no file written.</summary>
+    Private Sub Exportações(aviso As String, ParamArray exportar() As Action)
+        For Each exportação In exportar
+            Mensagens.Clear()
+            exportação()
+            Assert.StartsWith(aviso, Mensagens.Single())
+            Assert.Equal(Cursors.Default, Procura.Cursor)
+            Assert.False(Directory.Exists(App_Path() & "arquivos"))
+        Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
