@@ -67,9 +67,9 @@ Partial Public Class frmTelaPedidos
                 Exit Sub
             End If
 
-            ' The company name is trimmed and padded with spaces to exactly 50 characters. For
-            ' example, "ACME" becomes "ACME" followed by 46 spaces.
-            CodEmpresa = Trim(Empresa.RazaoSocial) & Space(50 - Len(Trim(Empresa.RazaoSocial)))
+            ' The company name is trimmed and padded with spaces, or cut, to exactly 50 characters.
+            ' For example, "ACME" becomes "ACME" followed by 46 spaces.
+            CodEmpresa = LSet(Trim(Empresa.RazaoSocial), 50)
             i = 10
             RPage.AddCB_MM(5, New RepString(FontTamanho7mm, Empresa.RazaoSocial))
             Dim EnderecoEmpresa = Trim(Empresa.Endereço) & "," & Trim(Empresa.Numero) & " - " & Trim(Empresa.Bairro) & " - " & Trim(Empresa.Cidade) & " - " _
@@ -183,9 +183,16 @@ Partial Public Class frmTelaPedidos
                 iRgInscr = MyDR("rg_inscr")
                 iEmail = MyDR("email")
                 CódigoCliente = MyDR("codigocliente")
+            Else
+                ' A client code not in clientes prints with no name and the placeholders below.
+                CódigoCliente = Val(iCodCliente)
+                iRazaoSocial = ""
+                iCgcCpf = DBNull.Value
+                iRgInscr = DBNull.Value
+                iEmail = DBNull.Value
             End If
-            ' A client without a classification is treated as code 0.
-            If IsDBNull(MyDR("classificação")) Then
+            ' A client without a classification, or not in clientes, is treated as code 0.
+            If Not MyDR.HasRows OrElse IsDBNull(MyDR("classificação")) Then
                 ws_Classificação = "0"
             Else
                 ws_Classificação = Val(MyDR("classificação"))
@@ -219,10 +226,13 @@ Partial Public Class frmTelaPedidos
             End If
             MyDR = cmd.ExecuteReader()
             ' Only the first phone row is used. When the client has no row, iTelefone and iContato
-            ' keep whatever value they held before.
+            ' are DBNull, so the placeholders print.
             If MyDR.Read() = True Then
                 iTelefone = MyDR("Telefone")
                 iContato = MyDR("Contato")
+            Else
+                iTelefone = DBNull.Value
+                iContato = DBNull.Value
             End If
             'Pegar endereço Cliente
             Sql = "Select Rua, Numero, CEP, Estado, Bairro, Cidade,complemento from enderecos where codcli = ?"
@@ -233,7 +243,7 @@ Partial Public Class frmTelaPedidos
             End If
             MyDR = cmd.ExecuteReader()
             ' Null address columns are replaced by " " or 0. The placeholders printed further down
-            ' therefore appear only when these variables are still DBNull.
+            ' therefore appear only when the client has no address row, which leaves them DBNull.
             If MyDR.Read() = True Then
                 If IsDBNull(MyDR("rua")) Then
                     iRua = " "
@@ -270,6 +280,13 @@ Partial Public Class frmTelaPedidos
                 Else
                     iComplemento = MyDR("complemento")
                 End If
+            Else
+                iRua = DBNull.Value
+                iNumero = DBNull.Value
+                iCEP = DBNull.Value
+                iEstado = DBNull.Value
+                iBairro = DBNull.Value
+                iCidade = DBNull.Value
             End If
             RPage.AddLT_MM(21, 22, New RepString(FontTamanho3mm, ws_PedidoConsulta & " - " & ws_Classificação))
             RPage.AddLT_MM(123, 22, New RepString(FontTamanho3mm, iVendedorNome))
@@ -521,8 +538,8 @@ SaltaLeitura:
             RPage.AddLT_MM(5, i + 5, New RepLineMM(LinhaFino, 200, 0))
 
 
-            ' The totals come from the order's row with lançamento = 0. The loop runs the query
-            ' again until that row is read, closing Conexao between tries.
+            ' The totals come from the order's row with lançamento = 0. An order without that row,
+            ' or a read that fails, ends the loop with no totals printed.
             Do
                 Sql = "Select Qte, valor, desconto from pedidos where número = ? and  lançamento = 0 "
                 If Conexao.State = ConnectionState.Closed Then
@@ -550,7 +567,7 @@ SaltaLeitura:
                     MsgBox("Erro Na Leitura do Total do Pedido. " & Err.Description)
                 End Try
                 Conexao.Close()
-            Loop
+            Loop While False
 
 
             RPage.AddLT_MM(5, i + 20, New RepLineMM(LinhaFino, 200, 0))

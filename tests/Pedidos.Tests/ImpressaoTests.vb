@@ -175,6 +175,45 @@ Public Class ImpressaoTests
         Assert.Equal("ESCPOS.imprimirlinha(</corte_total>)", comandos.Last)
     End Sub
 
+    ''' <summary>
+    ''' The A4 order again, now for a customer code that clientes lacks, from a company whose name
+    ''' passes 50 characters: the placeholders print, not the earlier customer's phone and address.
+    ''' </summary>
+    <Fact>
+    Public Sub A4DeClienteNaoCadastradoNaoLevaOsDadosDoAnterior()
+        Dim tela = TelaComPedido("Venda", {"Imprimir", "S"}, {"PedidoA4", "PDF"})
+        Dim pdf = App_Path() & "pedidos-" & Environment.MachineName & "-1.pdf"
+        tela.cmdImprimirA4.PerformClick()
+        Gravar("UPDATE pedidos SET cliente = 9 WHERE número = 1")
+        GravarEm("empresa", "UPDATE Empresa SET RazaoSocial = 'COMERCIO DE ALIMENTOS E BEBIDAS DO INTERIOR PAULISTA LTDA'")
+
+        tela.Relatórios.PerformClick()
+
+        Dim a4 = Linhas(TextoDoPdf(pdf))
+        Assert.Contains(a4, Function(l) l.StartsWith("COMERCIO DE ALIMENTOS E BEBIDAS DO INTERIOR PAULISTA LTDA"))
+        Assert.Contains("Cliente: 9- Fone: (xxx)xxxx-xxxx Contato:", a4)
+        Assert.Contains("Endereço: XXX Cep: _____-___ Estado: XX", a4)
+        Assert.Contains("Total R$ 45,90", a4)
+    End Sub
+
+    <Fact>
+    Public Sub A4DePedidoSemLancamentoZeroTerminaSemTotais()
+        Dim tela = TelaComPedido("Venda", {"LimparTela", "N"})
+        tela.btnSalvar.PerformClick()
+        Gravar("DELETE FROM pedidos WHERE número = 1 AND lançamento = 0")
+        Dim pdf = App_Path() & "pedidos-" & Environment.MachineName & "-1.pdf"
+        File.Delete(pdf)
+
+        ' Should the print wait for the row, it comes after 20 s, and with it the totals.
+        Using volta As New Threading.Timer(Sub(s) Gravar("INSERT INTO pedidos (número, lançamento, valor, desconto) VALUES (1, 0, 45.9, 0)"), Nothing, 20000, Threading.Timeout.Infinite)
+            tela.Relatórios.PerformClick()
+        End Using
+
+        Dim a4 = Linhas(TextoDoPdf(pdf))
+        Assert.Contains("3 00010 Café 500g 0901 12,50 0,00 37,50", a4)
+        Assert.DoesNotContain(a4, Function(l) l.StartsWith("Total R$"))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         SoltarTelas()
     End Sub
