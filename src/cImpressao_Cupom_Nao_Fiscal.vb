@@ -117,9 +117,10 @@ Public Class cImpressao_Cupom_Nao_Fiscal
 
         'Código para dois pedidos no mesmo cupom
         If xXx = "1" Then
-            ' When xXx is "1" (set just before a direct Print), the page handler opens a fresh
-            ' connection and reruns the item query itself. It then sets xXx back to "0" so this
-            ' happens only once per print.
+            ' When xXx is "1" (set just before a direct Print), the page handler closes the
+            ' connection BeginPrint opened, opens a fresh one and reruns the item query itself. It
+            ' then sets xXx back to "0" so this happens only once per print.
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
             Conexao = New OleDb.OleDbConnection(ConnectionString)
             If Conexao.State = ConnectionState.Closed Then
                 Conexao.Open()
@@ -212,9 +213,8 @@ Public Class cImpressao_Cupom_Nao_Fiscal
         numberOfLines = CInt(e.MarginBounds.Height / font.GetHeight(e.Graphics))
         PosicaoDaLinha = 180
         ' Items print while linesPerPage, which starts at 9 for the header, stays below
-        ' numberOfLines. Each printed item adds 2. HasMorePages is never set, so this is a
-        ' one-page job. Rows still in MyDR when the limit is reached are not drawn, but they are
-        ' not added to the totals either.
+        ' numberOfLines. Each printed item adds 2. When the limit is reached, the rows still in
+        ' MyDR go on the next page, and the footer with the totals on the last one.
         While linesPerPage < numberOfLines AndAlso MyDR.Read
             Produto = MyDR("produto")
             Descrição = MyDR("estoque_descrição")
@@ -271,6 +271,10 @@ Public Class cImpressao_Cupom_Nao_Fiscal
             TDesconto += Desconto
 
         End While
+        If linesPerPage >= numberOfLines Then
+            e.HasMorePages = True
+            Exit Sub
+        End If
 
 
         'Imprime linhas e Rodapé 
@@ -499,6 +503,10 @@ Public Class cImpressao_Cupom_Nao_Fiscal
             TDesconto += Desconto
 
         End While
+        If linesPerPage >= numberOfLines Then
+            e.HasMorePages = True
+            Exit Sub
+        End If
 
 
         'Imprime linhas e Rodapé 

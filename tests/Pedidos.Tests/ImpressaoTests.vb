@@ -214,6 +214,35 @@ Public Class ImpressaoTests
         Assert.DoesNotContain(a4, Function(l) l.StartsWith("Total R$"))
     End Sub
 
+    ''' <summary>
+    ''' The order of TelaComPedido saved with 38 more rows of its first item: 40 items, 1.470,90,
+    ''' more than one page holds.
+    ''' </summary>
+    Private Function PedidoLongo(ParamArray ini()() As String) As frmTelaPedidos
+        Dim tela = TelaComPedido("Venda", ini.Append({"LimparTela", "N"}).ToArray)
+        tela.btnSalvar.PerformClick()
+        Gravar("WITH RECURSIVE n(i) AS (SELECT 3 UNION ALL SELECT i + 1 FROM n WHERE i < 40) INSERT INTO pedidos (número, lançamento, produto, cliente, vendedor, qte, valor, desconto, data, hora, status, descrição) " &
+               "SELECT número, i, produto, cliente, vendedor, qte, valor, desconto, data, hora, status, descrição FROM pedidos, n WHERE número = 1 AND lançamento = 1")
+        Return tela
+    End Function
+
+    Private Function Páginas(texto As String) As Integer
+        Return texto.Count(Function(c) c = vbFormFeed)
+    End Function
+
+    <Fact>
+    Public Sub CupomNaoFiscalLongoSegueNaPaginaSeguinteComOTotalDeTodosOsItens()
+        PedidoLongo()
+        WritePrivateProfileString("Caixa", "imprime", "S", ArquivoIni)
+        Dim antes = PdfsDaFila()
+
+        Call New cImpressao_Cupom_Nao_Fiscal().ImprimiCupomPedido(1)
+
+        Dim cupom = PdfNovoDaFila(antes)
+        Assert.Equal(2, Páginas(cupom))
+        Assert.Contains("TOTAL 1.470,90", Linhas(cupom))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         SoltarTelas()
     End Sub
