@@ -279,6 +279,7 @@ Partial Public Class frmTelaPedidos
 
         Dim strNomeImpresora As String
         pd.DocumentName = NomeArquivoImp
+        RemoveHandler pd.PrintPage, AddressOf pd_PrintPage
         AddHandler pd.PrintPage, AddressOf pd_PrintPage
 
         Using stream As New System.IO.FileStream(pd.DocumentName, IO.FileMode.Open)

@@ -243,6 +243,22 @@ Public Class ImpressaoTests
         Assert.Contains("TOTAL 1.470,90", Linhas(cupom))
     End Sub
 
+    <Fact>
+    Public Sub CupomGenericoImpressoDuasVezesTemAsMesmasPaginas()
+        Dim tela = PedidoLongo({"ImpressoraGenerica", "S"}, {"ImpressoraCupom", "PDF"})
+        Dim antes = PdfsDaFila()
+        tela.cmdImprimirCupom.PerformClick()
+        Dim primeiro = PdfNovoDaFila(antes)
+        antes = PdfsDaFila()
+
+        tela.cmdImprimirCupom.PerformClick()
+
+        Dim segundo = PdfNovoDaFila(antes)
+        Assert.Equal(2, Páginas(primeiro))
+        Assert.Equal(2, Páginas(segundo))
+        Assert.Contains("Total: 1.470,90", Linhas(segundo))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         SoltarTelas()
     End Sub
