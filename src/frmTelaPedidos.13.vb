@@ -116,6 +116,7 @@ Partial Public Class frmTelaPedidos
                         e.Graphics.DrawString("Fone: " & MyDr1("Telefone"), fontNormal, Brushes.Black, 5, PosicaoDaLinha, New StringFormat)
                     End If
                 End If
+                MyDr1.Close()
             End If
         End If
         If ImprimirEnderecoINI = "S" Then
@@ -153,6 +154,7 @@ Partial Public Class frmTelaPedidos
                         e.Graphics.DrawString(EndLinha4, fontNormal, Brushes.Black, 5, PosicaoDaLinha, Esquerda)
                     End If
                 End If
+                MyDr1.Close()
             End If
         End If
         PosicaoDaLinha += 12
@@ -203,14 +205,14 @@ Partial Public Class frmTelaPedidos
             Produto = MyDR("produto")
             Referencia = MyDR("estoque_referência")
             If cboxOperacaoTB1.Text.Trim.ToUpper = "ORÇAMENTO" Then
-                ' An empty quote or order description falls back to the product description.
-                If MyDR("descriçãoOrçamento") = "" Then
+                ' An empty or null quote or order description falls back to the product description.
+                If MyDR("descriçãoOrçamento") & "" = "" Then
                     Descrição = MyDR("descriçãoProduto")
                 Else
                     Descrição = MyDR("descriçãoOrçamento")
                 End If
             Else
-                If MyDR("descriçãoPedido") = "" Then
+                If MyDR("descriçãoPedido") & "" = "" Then
                     Descrição = MyDR("descriçãoProduto")
                 Else
                     Descrição = MyDR("descriçãoPedido")
@@ -300,6 +302,10 @@ Partial Public Class frmTelaPedidos
             e.Graphics.DrawString("Total", fontPegaPrecoGaram, Brushes.Black, leftMargin - 95, PosicaoDaLinha, New StringFormat)
             e.Graphics.DrawString(VB6.Format(TCompra, "###,##0.00"), fontPegaPrecoGaram, Brushes.Black, 245, PosicaoDaLinha, Direita)
         End If
+        ' The pen, formats and fonts serve this page alone.
+        For Each objeto As IDisposable In New IDisposable() {forma, fmt, Esquerda, Direita, fontNormalGaram, fontNegrito, fontNegritoGaram, fontMini, fontPequena, fontNormal, fontNormalF, fontPegaPrecoGaram, fontPegaPreco, fontNegritoF, fontNegritoG, fontNegritoGF, fontMenor, fontPequena1}
+            objeto.Dispose()
+        Next
     End Sub
     Private Sub End_Print(ByVal sender As Object, ByVal byvale As PrintEventArgs)
 

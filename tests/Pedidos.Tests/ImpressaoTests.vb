@@ -259,6 +259,21 @@ Public Class ImpressaoTests
         Assert.Contains("Total: 1.470,90", Linhas(segundo))
     End Sub
 
+    <Fact>
+    Public Sub CupomDeItemSemDescricaoNoPedidoImprimeADoProduto()
+        Dim tela = TelaComPedido("Venda", {"LimparTela", "N"})
+        tela.btnSalvar.PerformClick()
+        Gravar("UPDATE pedidos SET descrição = NULL WHERE número = 1")
+        Dim antes = PdfsDaFila()
+
+        tela.cmdImprimirCupom.PerformClick()
+
+        Dim cupom = Linhas(PdfNovoDaFila(antes))
+        Assert.Contains("Café 500g 12,50 0,00 37,50", cupom)
+        Assert.Contains("Total 45,90", cupom)
+        Assert.Empty(Mensagens)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         SoltarTelas()
     End Sub
