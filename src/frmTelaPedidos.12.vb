@@ -28,7 +28,7 @@ Partial Public Class frmTelaPedidos
 
         End If
         ' Opening the writer this way replaces any command file left from an earlier receipt.
-        Dim gera_arquivo As New System.IO.StreamWriter(ArqEntrada)
+        Using gera_arquivo As New System.IO.StreamWriter(ArqEntrada)
 
         ' Activation is written first, so the printer is active before any print command.
         gera_arquivo.WriteLine("EscPos.Ativar")
@@ -150,7 +150,7 @@ Partial Public Class frmTelaPedidos
                         gera_arquivo.WriteLine("EscPos.imprimirlinha(Desconto" & VB6.Format(ListadePedidos(ws_cont).desconto, "Standard") & ")")
                     End If
                 ElseIf ListadePedidos(ws_cont).valor < 0 Then
-                    TotalDesconto += ListadePedidos(ws_cont).valor
+                    TotalDesconto += (ListadePedidos(ws_cont).valor * -1)
                     gera_arquivo.WriteLine("EscPos.imprimirlinha(Desconto" & VB6.Format(ListadePedidos(ws_cont).valor, "Standard") & ")")
                     TotalPedido += FormatNumber(ListadePedidos(ws_cont).valor, 2)
                 Else
@@ -247,7 +247,7 @@ Partial Public Class frmTelaPedidos
 
         ' The cut command ends the receipt and must stay last.
         gera_arquivo.WriteLine("ESCPOS.imprimirlinha(</corte_total>)")
-        gera_arquivo.Close()
+        End Using
 
         If System.IO.File.Exists(PathAcBrNfeMonitor & "\ent.txt") = True Then
             System.IO.File.Delete(PathAcBrNfeMonitor & "\ent.txt")
