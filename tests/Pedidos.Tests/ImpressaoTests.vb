@@ -175,6 +175,105 @@ Public Class ImpressaoTests
         Assert.Equal("ESCPOS.imprimirlinha(</corte_total>)", comandos.Last)
     End Sub
 
+    ''' <summary>
+    ''' The A4 order again, now for a customer code that clientes lacks, from a company whose name
+    ''' passes 50 characters: the placeholders print, not the earlier customer's phone and address.
+    ''' </summary>
+    <Fact>
+    Public Sub A4DeClienteNaoCadastradoNaoLevaOsDadosDoAnterior()
+        Dim tela = TelaComPedido("Venda", {"Imprimir", "S"}, {"PedidoA4", "PDF"})
+        Dim pdf = App_Path() & "pedidos-" & Environment.MachineName & "-1.pdf"
+        tela.cmdImprimirA4.PerformClick()
+        Gravar("UPDATE pedidos SET cliente = 9 WHERE número = 1")
+        GravarEm("empresa", "UPDATE Empresa SET RazaoSocial = 'COMERCIO DE ALIMENTOS E BEBIDAS DO INTERIOR PAULISTA LTDA'")
+
+        tela.Relatórios.PerformClick()
+
+        Dim a4 = Linhas(TextoDoPdf(pdf))
+        Assert.Contains(a4, Function(l) l.StartsWith("COMERCIO DE ALIMENTOS E BEBIDAS DO INTERIOR PAULISTA LTDA"))
+        Assert.Contains("Cliente: 9- Fone: (xxx)xxxx-xxxx Contato:", a4)
+        Assert.Contains("Endereço: XXX Cep: _____-___ Estado: XX", a4)
+        Assert.Contains("Total R$ 45,90", a4)
+    End Sub
+
+    <Fact>
+    Public Sub A4DePedidoSemLancamentoZeroTerminaSemTotais()
+        Dim tela = TelaComPedido("Venda", {"LimparTela", "N"})
+        tela.btnSalvar.PerformClick()
+        Gravar("DELETE FROM pedidos WHERE número = 1 AND lançamento = 0")
+        Dim pdf = App_Path() & "pedidos-" & Environment.MachineName & "-1.pdf"
+        File.Delete(pdf)
+
+        ' Should the print wait for the row, it comes after 20 s, and with it the totals.
+        Using volta As New Threading.Timer(Sub(s) Gravar("INSERT INTO pedidos (número, lançamento, valor, desconto) VALUES (1, 0, 45.9, 0)"), Nothing, 20000, Threading.Timeout.Infinite)
+            tela.Relatórios.PerformClick()
+        End Using
+
+        Dim a4 = Linhas(TextoDoPdf(pdf))
+        Assert.Contains("3 00010 Café 500g 0901 12,50 0,00 37,50", a4)
+        Assert.DoesNotContain(a4, Function(l) l.StartsWith("Total R$"))
+    End Sub
+
+    ''' <summary>
+    ''' The order of TelaComPedido saved with 38 more rows of its first item: 40 items, 1.470,90,
+    ''' more than one page holds.
+    ''' </summary>
+    Private Function PedidoLongo(ParamArray ini()() As String) As frmTelaPedidos
+        Dim tela = TelaComPedido("Venda", ini.Append({"LimparTela", "N"}).ToArray)
+        tela.btnSalvar.PerformClick()
+        Gravar("WITH RECURSIVE n(i) AS (SELECT 3 UNION ALL SELECT i + 1 FROM n WHERE i < 40) INSERT INTO pedidos (número, lançamento, produto, cliente, vendedor, qte, valor, desconto, data, hora, status, descrição) " &
+               "SELECT número, i, produto, cliente, vendedor, qte, valor, desconto, data, hora, status, descrição FROM pedidos, n WHERE número = 1 AND lançamento = 1")
+        Return tela
+    End Function
+
+    Private Function Páginas(texto As String) As Integer
+        Return texto.Count(Function(c) c = vbFormFeed)
+    End Function
+
+    <Fact>
+    Public Sub CupomNaoFiscalLongoSegueNaPaginaSeguinteComOTotalDeTodosOsItens()
+        PedidoLongo()
+        WritePrivateProfileString("Caixa", "imprime", "S", ArquivoIni)
+        Dim antes = PdfsDaFila()
+
+        Call New cImpressao_Cupom_Nao_Fiscal().ImprimiCupomPedido(1)
+
+        Dim cupom = PdfNovoDaFila(antes)
+        Assert.Equal(2, Páginas(cupom))
+        Assert.Contains("TOTAL 1.470,90", Linhas(cupom))
+    End Sub
+
+    <Fact>
+    Public Sub CupomGenericoImpressoDuasVezesTemAsMesmasPaginas()
+        Dim tela = PedidoLongo({"ImpressoraGenerica", "S"}, {"ImpressoraCupom", "PDF"})
+        Dim antes = PdfsDaFila()
+        tela.cmdImprimirCupom.PerformClick()
+        Dim primeiro = PdfNovoDaFila(antes)
+        antes = PdfsDaFila()
+
+        tela.cmdImprimirCupom.PerformClick()
+
+        Dim segundo = PdfNovoDaFila(antes)
+        Assert.Equal(2, Páginas(primeiro))
+        Assert.Equal(2, Páginas(segundo))
+        Assert.Contains("Total: 1.470,90", Linhas(segundo))
+    End Sub
+
+    <Fact>
+    Public Sub CupomDeItemSemDescricaoNoPedidoImprimeADoProduto()
+        Dim tela = TelaComPedido("Venda", {"LimparTela", "N"})
+        tela.btnSalvar.PerformClick()
+        Gravar("UPDATE pedidos SET descrição = NULL WHERE número = 1")
+        Dim antes = PdfsDaFila()
+
+        tela.cmdImprimirCupom.PerformClick()
+
+        Dim cupom = Linhas(PdfNovoDaFila(antes))
+        Assert.Contains("Café 500g 12,50 0,00 37,50", cupom)
+        Assert.Contains("Total 45,90", cupom)
+        Assert.Empty(Mensagens)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         SoltarTelas()
     End Sub
