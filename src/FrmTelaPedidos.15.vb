@@ -142,6 +142,7 @@ Partial Public Class frmTelaPedidos
 
     Public Sub VerificarACBR()
         Dim proceso() As Process
+        Dim Espera As Integer
 
         PathAcBrNfeMonitor = Fu_le_Meuini("Pedido", "PathAcBrNfeMonitor", 200)
         If Trim(PathAcBrNfeMonitor) = "" Then PathAcBrNfeMonitor = "C:\ACBrMonitor"
@@ -179,13 +180,20 @@ Partial Public Class frmTelaPedidos
             ' means a fresh answer.
             LimparLog.logEvento(PathSainfe)
             MeuLog.log("BAL.ativo", PathEntNfe)
-            ' Polls once per second with no time limit; this handler does not return until the
-            ' monitor writes the reply.
-            Do While Dir(PathSainfe) = ""
+            ' Polls once per second for at most 10 seconds; a monitor that has written no reply by
+            ' then (not started, or not answering) counts as an error reply.
+            Espera = 0
+            Do While Dir(PathSainfe) = "" And Espera < 10
                 System.Threading.Thread.Sleep(1000)
+                Espera += 1
             Loop
 
-            LerLog.log("", PathSainfe)
+            If Dir(PathSainfe) = "" Then
+                ws_ok = False
+                Xmotivo = "ACBrMonitor não respondeu em " & PathAcBrNfeMonitor
+            Else
+                LerLog.log("", PathSainfe)
+            End If
 
             ' ws_ok is tested after the reply is read and decides between the retry prompt and
             ' success.
@@ -207,14 +215,21 @@ Partial Public Class frmTelaPedidos
     End Sub
 
     Private Sub AtivarBalança()
+        Dim Espera As Integer
         ws_função = "Ativo"
         LimparLog.logEvento(PathSainfe)
         MeuLog.log("BAL.ativar", PathEntNfe)
-        Do While Dir(PathSainfe) = ""
+        Do While Dir(PathSainfe) = "" And Espera < 10
             System.Threading.Thread.Sleep(1000)
+            Espera += 1
         Loop
 
-        LerLog.log("", PathSainfe)
+        If Dir(PathSainfe) = "" Then
+            ws_ok = False
+            Xmotivo = "ACBrMonitor não respondeu em " & PathAcBrNfeMonitor
+        Else
+            LerLog.log("", PathSainfe)
+        End If
 
         If ws_ok = False Then
             Me.Cursor = Cursors.Default

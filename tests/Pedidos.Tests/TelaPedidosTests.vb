@@ -23,6 +23,30 @@ Public Class TelaPedidosTests
         Assert.Equal(1, tela.EMpresas.Código)
     End Sub
 
+    ''' <summary>
+    ''' A monitor that writes no reply (here one that can not start: its folder's lock is taken)
+    ''' is an error reply after 10 s, with the retry prompt, not a screen that hangs for good.
+    ''' </summary>
+    <Fact>
+    Public Sub BalançaSemRespostaDoMonitor()
+        Dim tela = AbrirTelaPedidos()
+        Dim pasta = IO.Path.Combine(IO.Path.GetTempPath(), "acbr-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(pasta)
+        IO.File.Copy(App_Path() & "ACBrMonitor.exe", IO.Path.Combine(pasta, "ACBrMonitor.exe"))
+        EscreveIni("Pedido", "PathAcBrNfeMonitor", pasta)
+        ws_ok = False
+        Telas.Resposta = Windows.Forms.DialogResult.No
+
+        Using trava As New IO.FileStream(IO.Path.Combine(pasta, "ACBrMonitor.lock"), IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
+            trava.Lock(0, 1)
+            ' A late reply, so that a wait with no limit ends too.
+            Threading.Tasks.Task.Delay(20000).ContinueWith(Sub(t) IO.File.WriteAllText(IO.Path.Combine(pasta, "sai.txt"), "ERRO: resposta tardia"))
+            tela.VerificarACBR()
+        End Using
+
+        Assert.Equal({"ACBrMonitor não respondeu em " & pasta, "Deseja tentar novamente?"}, Mensagens)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         SoltarTelas()
     End Sub
