@@ -284,8 +284,8 @@ Partial Public Class frmTelaPedidos
 
         'Grava Header do pedido
         Dim HeaderParams As New ArrayList
-        MySql = "Insert into Pedidos(número,Lançamento,Produto,Cliente,Vendedor,qte,valor,Desconto,Data,pagto,operação,status,hora,nome,transporte,condição,obs,SeuPedido,PerIcms,"
-        MySql = MySql & "ValIcms,PerIpi,ValIpi,Comissao,tabela,Representante,ComissRepres,DataDeEntrega,statuspedido,descrição2,tipopedido,acrescimo,faturar,faturado,faltas,volume,"
+        MySql = "Insert into Pedidos(número,Lançamento,Produto,Cliente,Vendedor,qte,valor,Desconto,Data,DataDeEntrega,operação,status,hora,nome,transporte,condição,obs,SeuPedido,PerIcms,"
+        MySql = MySql & "ValIcms,PerIpi,ValIpi,Comissao,tabela,Representante,ComissRepres,pagto,statuspedido,descrição2,tipopedido,acrescimo,faturar,faturado,faltas,volume,"
         MySql = MySql & "numnota,emissão,orçamento,pesobruto,comanda,flag,cupom,cancelado,CustoPedido,formapagto,alerta,impresso,OrdemDeCompra)"
         MySql = MySql & "Values(" & UltimoPedido1 & ", 0, '00000', ?,"
         HeaderParams.Add(MyCodCliente)
@@ -316,7 +316,8 @@ Partial Public Class frmTelaPedidos
         If CheckBoxDataEntrega.Checked = False Then
             MySql = MySql & "null,"
         Else
-            MySql = MySql & DataEntrega.Value & ","
+            MySql = MySql & "?,"
+            HeaderParams.Add(DataEntrega.Value)
         End If
         MySql = MySql & Val(cboxOperacaoTB1.SelectedValue) & ",'0'"
         'pega data e hora do SO

@@ -321,8 +321,8 @@ Partial Public Class frmTelaPedidos
 
         Loop
 
-        MySql = "Insert into Pedidos(número,Lançamento,Produto,Cliente,Vendedor,qte,valor,Desconto,Data,pagto,operação,status,hora,nome,transporte,condição,obs,SeuPedido,PerIcms,"
-        MySql = MySql & "ValIcms,PerIpi,ValIpi,Comissao,tabela,Representante,ComissRepres,DataDeEntrega,statuspedido,descrição2,tipopedido,acrescimo,faturar,faturado,faltas,volume,"
+        MySql = "Insert into Pedidos(número,Lançamento,Produto,Cliente,Vendedor,qte,valor,Desconto,Data,DataDeEntrega,operação,status,hora,nome,transporte,condição,obs,SeuPedido,PerIcms,"
+        MySql = MySql & "ValIcms,PerIpi,ValIpi,Comissao,tabela,Representante,ComissRepres,pagto,statuspedido,descrição2,tipopedido,acrescimo,faturar,faturado,faltas,volume,"
         MySql = MySql & "numnota,emissão,orçamento,pesobruto,comanda,flag,cupom,cancelado,CustoPedido,formapagto,alerta,impresso,OrdemDeCompra,OrdemServico,ocorrências,"
         MySql = MySql & "cep,rua,numero,complemento,bairro,cidade,estado,codmunicipio,comprador,OcDepartamento)"
 
@@ -359,7 +359,7 @@ Partial Public Class frmTelaPedidos
         If CheckBoxDataEntrega.Checked = False Then
             MySql = MySql & "null,"
         Else
-            MySql = MySql & DataEntrega.Value & ","
+            MySql = MySql & "'" & If(TipoBcoDados = "SQL", ConverteDataSQL(DataEntrega.Value), CStr(DataEntrega.Value)) & "',"
         End If
 
         MySql = MySql & Val(cboxOperacaoTB1.SelectedValue) & ",'0'"

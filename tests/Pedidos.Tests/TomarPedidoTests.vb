@@ -240,6 +240,17 @@ Public Class TomarPedidoTests
         Assert.Empty(Mensagens)
     End Sub
 
+    <Fact>
+    Public Sub DataDeEntregaGravadaNoCabeçalho()
+        Itens()
+        tela.CheckBoxDataEntrega.Checked = True
+        tela.DataEntrega.Value = New Date(2027, 1, 5)
+        tela.btnSalvar.PerformClick()
+
+        Assert.Equal(New Date(2027, 1, 5), Valores(Of Date)("select DataDeEntrega from pedidos where número = 1 and lançamento = 0").Single())
+        Assert.Equal(0L, Valores(Of Long)("select count(pagto) from pedidos where número = 1").Single())
+    End Sub
+
     ''' <summary>A saved order opened again and refused for its volumes keeps its rows.</summary>
     <Fact>
     Public Sub VendaRecusadaAoRegravarContinuaGravada()
