@@ -102,6 +102,8 @@ Partial Public Class frmTelaPedidos
         PesoProduto = 0
         If TxtPesoBruto.Text = "" Then TxtPesoBruto.Text = 0
 
+        'itens e header numa transação: se um insert falha, nenhum fica gravado
+        Dim Transação = Conexao.BeginTransaction()
         While MyDR.Read
             Dim ItemParams As New ArrayList
             If IsDBNull(MyDR.Item("NotaFiscal")) Then
@@ -271,10 +273,13 @@ Partial Public Class frmTelaPedidos
                 For Each valor As Object In ItemParams
                     cmd.Parameters.AddWithValue("?", valor)
                 Next
+                cmd.Transaction = Transação
                 cmd.ExecuteNonQuery()
                 MeuLog.log(String.Format(Now & " - Pedido alterado: " & UltimoPedido1 & " PC: " & System.Environment.MachineName() & " Usuário: " & CódigoDoUsuário & " " & MySql), App_Path() & "LogPedidos.dat")
             Catch ex As Exception
                 MsgBox("Erro Gravando Item do Pedido: " & MyUltimoItemLanc & " " & Err.Description)
+                Transação.Rollback()
+                Exit Sub
             End Try
             TotalDesconto = TotalDesconto + MyDR.Item("desconto")
             TotalGeral = TotalGeral + MyDR.Item("qte")
@@ -394,10 +399,14 @@ Partial Public Class frmTelaPedidos
             For Each valor As Object In HeaderParams
                 cmd.Parameters.AddWithValue("?", valor)
             Next
+            cmd.Transaction = Transação
             cmd.ExecuteNonQuery()
+            Transação.Commit()
         Catch ex As Exception
             MsgBox("Erro Gravando Header do Pedido1. " & Err.Description)
-            MeuLog.log(String.Format(Now & " - Erro Gravando Header do Pedido1: " & UltimoPedido1 & " Erro: " & Err.Description & " " & Sql), App_Path() & "LogPedidos.dat")
+            MeuLog.log(String.Format(Now & " - Erro Gravando Header do Pedido1: " & UltimoPedido1 & " Erro: " & Err.Description & " " & MySql), App_Path() & "LogPedidos.dat")
+            Transação.Rollback()
+            Exit Sub
         End Try
         MeuLog.log(String.Format(Now & " - Pedido Gravado: " & UltimoPedido1 & " " & MySql), App_Path() & "LogPedidos.dat")
         Conexao.Close()

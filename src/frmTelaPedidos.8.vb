@@ -99,6 +99,8 @@ Partial Public Class frmTelaPedidos
         If TxtPesoBruto.Text = "" Then
             TxtPesoBruto.Text = 0
         End If
+        ' Items and header are written in one transaction: when one insert fails, none is kept.
+        Dim Transação = Conexao.BeginTransaction()
         Do While MyDR.Read
             If IsDBNull(MyDR("NotaFiscal")) Then
                 MyNota = " "
@@ -308,10 +310,13 @@ Partial Public Class frmTelaPedidos
             Try
                 cmd = New OleDbCommand(MySql, Conexao)
                 cmd.CommandText = MySql
+                cmd.Transaction = Transação
                 cmd.ExecuteNonQuery()
                 MeuLog.log(String.Format(Now() & " - " & "Pedido alterado: " & UltimoPedido1 & " PC: " & Environment.MachineName & " Usuário: " & CódigoDoUsuário & " " & MySql), App_Path() & "LogPedidos.dat")
             Catch ex As Exception
                 MsgBox("Erro Gravando Item do Pedido: " & Item & " " & Err.Description, MsgBoxStyle.OkOnly)
+                Transação.Rollback()
+                Exit Sub
             End Try
 
             TotalDesconto = TotalDesconto + MyDR("desconto")
@@ -441,11 +446,15 @@ Partial Public Class frmTelaPedidos
 
         cmd = New OleDbCommand(MySql, Conexao)
         cmd.CommandText = MySql
+        cmd.Transaction = Transação
         Try
             cmd.ExecuteNonQuery()
+            Transação.Commit()
         Catch ex As Exception
             MsgBox("Erro Gravando Header do Pedido1. " & Err.Description, MsgBoxStyle.OkOnly)
-            MeuLog.log(String.Format(Now() & " - " & "Erro Gravando Header do Pedido1: " & UltimoPedido1 & " Erro: " & Err.Description & " " & Sql), App_Path() & "LogPedidos.dat")
+            MeuLog.log(String.Format(Now() & " - " & "Erro Gravando Header do Pedido1: " & UltimoPedido1 & " Erro: " & Err.Description & " " & MySql), App_Path() & "LogPedidos.dat")
+            Transação.Rollback()
+            Exit Sub
         End Try
         MeuLog.log(String.Format(Now() & " - " & "Pedido Gravado: " & UltimoPedido1 & " " & MySql), App_Path() & "LogPedidos.dat")
         Conexao.Close()

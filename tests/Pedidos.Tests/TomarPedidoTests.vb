@@ -251,6 +251,23 @@ Public Class TomarPedidoTests
         Assert.Equal(0L, Valores(Of Long)("select count(pagto) from pedidos where número = 1").Single())
     End Sub
 
+    ''' <summary>
+    ''' An insert that fails (here refused by a trigger), of an item or of the header, leaves no
+    ''' part of the order written; its items stay on the screen for another try.
+    ''' </summary>
+    <Theory>
+    <InlineData(2)>
+    <InlineData(0)>
+    Public Sub PedidoQueFalhaAoGravarNãoFicaPelaMetade(lançamento As Integer)
+        Gravar("create trigger falha before insert on pedidos when new.lançamento = " & lançamento & " begin select raise(abort, 'falha'); end")
+        Itens()
+        tela.btnSalvar.PerformClick()
+
+        Assert.Equal(0L, Valores(Of Long)("select count(*) from pedidos").Single())
+        Assert.StartsWith("Erro Gravando", Mensagens.Single())
+        Assert.Equal(2, tela.DataGridviewPedido1.Rows.Count)
+    End Sub
+
     ''' <summary>A saved order opened again and refused for its volumes keeps its rows.</summary>
     <Fact>
     Public Sub VendaRecusadaAoRegravarContinuaGravada()
