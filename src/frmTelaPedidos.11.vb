@@ -6,10 +6,13 @@ Partial Public Class frmTelaPedidos
     Public Sub OperaçaoOrçamento()
         Dim ws_Status As String
         ' A zero or blank number means a new quote. Any other number replaces that quote: its
-        ' items and header are deleted and rewritten under the same number.
+        ' items and header are deleted and rewritten under the same number, in one transaction
+        ' with the inserts, so a failed insert leaves the quote as it was.
+        Dim Transação = Conexao.BeginTransaction()
         If Val(txtPedNumTB1.Text) = 0 Then
             Sql = "Select max(número) as Número from orçamentos"
             cmd = New OleDbCommand(Sql, Conexao)
+            cmd.Transaction = Transação
             ' CommandBehavior.CloseConnection closes the connection when this reader is closed.
             MyDR = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Try
@@ -36,6 +39,7 @@ Partial Public Class frmTelaPedidos
             End If
             cmd = New OleDbCommand(Sql, Conexao)
             cmd.CommandText = Sql
+            cmd.Transaction = Transação
             cmd.ExecuteNonQuery() 'Apagando os Itens do Orçamento/Pedido
             If TipoBcoDados = "SQL" Then
                 Sql = "delete  from orçamentos where número=" & Val(txtPedNumTB1.Text)
@@ -44,6 +48,7 @@ Partial Public Class frmTelaPedidos
             End If
             cmd = New OleDbCommand(Sql, Conexao)
             cmd.CommandText = Sql
+            cmd.Transaction = Transação
             cmd.ExecuteNonQuery() 'Apagando o Header do Orçamento/Pedido
         End If
         txtPedNumTB1.Text = UltimoOrçamento1
@@ -89,9 +94,12 @@ Partial Public Class frmTelaPedidos
                 ' The same value fills both valor and original.
                 cmd.Parameters.AddWithValue("?", ws_Valor)
                 cmd.Parameters.AddWithValue("?", MyDR.Item("lançamento"))
+                cmd.Transaction = Transação
                 cmd.ExecuteNonQuery() 'Gravando o Item
             Catch ex As Exception
                 MsgBox("Erro Durante Gravação do Item do Orçamento: " & Err.Description & " - " & MySql, vbOKOnly)
+                Transação.Rollback()
+                Exit Sub
             End Try
             NúmeroOrça = UltimoOrçamento1
             ClienteOrça = txtCodClienteTB1.Text
@@ -156,14 +164,17 @@ Partial Public Class frmTelaPedidos
             cmd.Parameters.AddWithValue("?", ComboTipoPedido.SelectedValue & " ")
             cmd.Parameters.AddWithValue("?", Trim(ComboStatus1.SelectedValue) & " ")
             cmd.Parameters.AddWithValue("?", txtPedCliTB1.Text & " ")
+            cmd.Transaction = Transação
             cmd.ExecuteNonQuery() 'Gravando o Header do orçamento
+            Transação.Commit()
             If ExibirNúmeroPedidoNaTelaINI = "S" Then
                 MsgBox("Orçamento N° " & NúmeroOrça & "", MsgBoxStyle.Information, "Orçamento")
             End If
         Catch ex As Exception
             MsgBox("Erro na geração do Header do orçamento. " & Err.Description, vbCritical)
-            ' A failed header insert leaves the items already written and skips printing and
-            ' clearing.
+            ' A failed header insert takes back the items written (and the deletion of the quote
+            ' saved before) and skips printing and clearing.
+            Transação.Rollback()
             Exit Sub
         End Try
         Conexao.Close()

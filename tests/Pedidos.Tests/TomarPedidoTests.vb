@@ -319,6 +319,22 @@ Public Class TomarPedidoTests
         Assert.True(tela.radioAprovado_TB1.Checked)
     End Sub
 
+    ''' <summary>A quote saved again whose header can not be written (refused by a trigger) stays as it was.</summary>
+    <Fact>
+    Public Sub OrçamentoQueFalhaAoRegravarContinuaGravado()
+        tela.cboxOperacaoTB1.Text = "Orçamento"
+        Itens()
+        tela.btnSalvar.PerformClick()
+        tela.cboxOperacaoTB1.Text = "Orçamento"
+        Digitar(tela.txtPedNumTB1, "3")
+        Item("P3", "1")
+        Gravar("create trigger falha before insert on orçamentos begin select raise(abort, 'falha'); end")
+        tela.btnSalvar.PerformClick()
+
+        Assert.Equal({"P1", "P2"}, Valores(Of String)("select produto from orça_itens where número = 3 order by lançamento"))
+        Assert.Equal(1L, Valores(Of Long)("select count(*) from orçamentos where número = 3").Single())
+    End Sub
+
     ''' <summary>Lists are cleared also from a row other than their first (Mono takes them back there).</summary>
     <Fact>
     Public Sub TelaLimpa()
