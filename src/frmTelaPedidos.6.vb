@@ -39,6 +39,18 @@ Partial Public Class frmTelaPedidos
 
             If MsgBox("Deseja ratear o desconto nos ítens ?", MsgBoxStyle.Question + vbYesNo) = MsgBoxResult.Yes Then
 
+                ' Above the maximum, a prorated discount too needs the supervisor password.
+                txtDescPercentualTB1.Text = FormatNumber(((txtDescValorTB1.Text / lblTotalPedido.Text) * 100), DecimalValor)
+                If CDbl(txtDescPercentualTB1.Text) > CDbl(PorcentagemMaximoDescontoINI) Then
+                    MsgBox("Desconto Acima Do Permitido " & PorcentagemMaximoDescontoINI & "%", MsgBoxStyle.Critical, "ATENÇÃO!")
+                    FrmSenhaMaster.ShowDialog()
+                    If SenhaDesconto = False Then
+                        txtDescPercentualTB1.Text = ""
+                        ws_erro = "1"
+                        Exit Sub
+                    End If
+                End If
+
                 ' Thousand and decimal separators follow the current culture, e.g. 1234.5 becomes
                 ' "1.234,50" under pt-BR.
                 DESCONTO_RATEIO = VB6.Format(CDbl(txtDescValorTB1.Text), "###,##0.00")
@@ -79,7 +91,7 @@ Partial Public Class frmTelaPedidos
                 Desconto1 = VB6.Format(CDbl(txtDescValorTB1.Text), "###,##0.00")
                 SubTotal1 = CStr(-Desconto1)
 
-                DescricaoProduto1 = "DESCONTO " & FormatCurrency(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
+                DescricaoProduto1 = "DESCONTO " & FormatNumber(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
 
             Else
 
@@ -96,6 +108,7 @@ Partial Public Class frmTelaPedidos
                 Else
                     Desconto1 = VB6.Format(CDbl(txtDescValorTB1.Text), "###,##0.00")
                     SubTotal1 = CStr(-Desconto1)
+                    DescricaoProduto1 = "DESCONTO " & FormatNumber(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
                     ws_erro = 0
                     Exit Sub
                 End If
@@ -111,7 +124,7 @@ Partial Public Class frmTelaPedidos
 
             SubTotal1 = CStr(-Desconto1)
 
-            DescricaoProduto1 = "DESCONTO " & FormatCurrency(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
+            DescricaoProduto1 = "DESCONTO " & FormatNumber(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
 
         Else
 
@@ -185,6 +198,14 @@ Partial Public Class frmTelaPedidos
                         Exit Sub
                     End If
 
+                    ' Approved: prorated as within the maximum.
+                    DESCONTO_RATEIO = FormatCurrency((lblTotalPedido.Text * txtDescPercentualTB1.Text) / 100, 2)
+                    RateioDescontoGlobalPercentual()
+                    txtDescValorTB1.Text = ""
+                    txtDescPercentualTB1.Text = 0
+                    cboxValorTB1.Enabled = True
+                    txtCodProdTB1.Select()
+                    ws_erro = "1"
 
                 End If
 
@@ -200,7 +221,7 @@ Partial Public Class frmTelaPedidos
 
                     SubTotal1 = -Desconto1
 
-                    DescricaoProduto1 = "DESCONTO " & FormatCurrency(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
+                    DescricaoProduto1 = "DESCONTO " & FormatNumber(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
 
                     Exit Sub
 
@@ -227,7 +248,7 @@ Partial Public Class frmTelaPedidos
                 Desconto1 = FormatCurrency((lblTotalPedido.Text * txtDescPercentualTB1.Text) / 100, 2)
                 SubTotal1 = -Desconto1
 
-                DescricaoProduto1 = "DESCONTO " & FormatCurrency(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
+                DescricaoProduto1 = "DESCONTO " & FormatNumber(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
 
             Else
 
@@ -244,6 +265,7 @@ Partial Public Class frmTelaPedidos
                     ws_erro = "0"
                     Desconto1 = FormatCurrency((lblTotalPedido.Text * txtDescPercentualTB1.Text) / 100, 2)
                     SubTotal1 = -Desconto1
+                    DescricaoProduto1 = "DESCONTO " & FormatNumber(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
                 End If
             End If
         End If

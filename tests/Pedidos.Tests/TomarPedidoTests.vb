@@ -131,7 +131,7 @@ Public Class TomarPedidoTests
         Itens()
         Digitar(tela.txtDescPercentualTB1, "4,52")
 
-        Assert.Equal("DESCONTO R$ 4,52 % SOBRE R$ 30,00", tela.DataGridviewPedido1.Rows(2).Cells("Descrição").Value)
+        Assert.Equal("DESCONTO 4,52 % SOBRE R$ 30,00", tela.DataGridviewPedido1.Rows(2).Cells("Descrição").Value)
         Assert.Equal("28,64", tela.lblTotalPedido.Text)
         Assert.Equal("1,36", tela.lblDescontoTB1.Text)
     End Sub
@@ -156,6 +156,28 @@ Public Class TomarPedidoTests
 
         Assert.Equal("24,00", tela.lblTotalPedido.Text)
         Assert.Equal({"Desconto Acima Do Permitido 10%", "Desconto Acima Do Permitido 10%"}, Mensagens)
+    End Sub
+
+    ''' <summary>A discount spread over the items ([Pedido] rateardesconto=S) too: above the limit only with the password.</summary>
+    <Fact>
+    Public Sub DescontoRateadoAcimaDoLimiteSóComASenha()
+        RatearDescontoINI = "S"
+        Itens()
+        QuandoAbrir(Of FrmSenhaMaster)(Sub(senha)
+                                           senha.TxtSenha.Text = "0000"
+                                           senha.Button1.PerformClick()
+                                       End Sub)
+        Digitar(tela.txtDescValorTB1, "6")
+        Assert.Equal("30,00", tela.lblTotalPedido.Text)
+
+        QuandoAbrir(Of FrmSenhaMaster)(Sub(senha)
+                                           senha.TxtSenha.Text = "1234"
+                                           senha.Button1.PerformClick()
+                                       End Sub)
+        Digitar(tela.txtDescPercentualTB1, "20")
+
+        Assert.Equal("24,00", tela.lblTotalPedido.Text)
+        Assert.Equal(2, tela.DataGridviewPedido1.Rows.Count)
     End Sub
 
     ''' <summary>A deleted item leaves a gap: the next one is numbered after the highest.</summary>
