@@ -188,7 +188,7 @@ Partial Public Class frmTelaPedidos
                     For I As Integer = 1 To 2
                         If PerguntarImprimirINI = "S" Then
                             If MsgBox("Deseja Imprimir Pedido/Orçamento?", vbYesNo, "Garmevio") = vbYes Then
-                                ImprimindoCupomPedidoA4()
+                                ImprimindoOrçamentoA4()
                             End If
                         Else
                             ImprimindoOrçamentoA4()

@@ -341,6 +341,19 @@ Public Class TomarPedidoTests
         Assert.True(tela.radioAprovado_TB1.Checked)
     End Sub
 
+    ''' <summary>Printing on A4 two copies, asked for each, prints the quote (as a PDF beside the program).</summary>
+    <Fact>
+    Public Sub OrçamentoImpressoEmA4DuasViasPerguntando()
+        ImprimirINI = "S" : ImprimirA4 = "PDF" : ImprimirCopiaINI = "S" : PerguntarImprimirINI = "S"
+        Dim pdf = App_Path() & "orcamento-" & Environment.MachineName & "-3.pdf"
+        IO.File.Delete(pdf)
+        tela.cboxOperacaoTB1.Text = "Orçamento"
+        Itens()
+        tela.btnSalvar.PerformClick()
+
+        Assert.True(IO.File.Exists(pdf))
+    End Sub
+
     ''' <summary>A quote saved again whose header can not be written (refused by a trigger) stays as it was.</summary>
     <Fact>
     Public Sub OrçamentoQueFalhaAoRegravarContinuaGravado()
