@@ -15,7 +15,7 @@ Partial Public Class frmTelaPedidos
             ' This connection uses the global SQL credentials and server, not the fields of the
             ' company record.
             ConnectionStringMovto = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=900; User ID=" & UsuarioSql & ";Password=" & senhaSQL & ";Initial Catalog=" & NomeDoBanco & ";Data Source=" & Servidor
-        ElseIf Mid(TipoBcoDados, 1, 3) = "POSTGRESQL" Then
+        ElseIf Mid(TipoBcoDados, 1, 10) = "POSTGRESQL" Then
             ConnectionString = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=900; User ID=postgres;Password=SENHA_BANCO;Initial Catalog=banco_aula;Data Source=" & "127.0.0.1"
             Conexao = New OleDb.OleDbConnection(ConnectionString)
             ConnectionStringMovto = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=900; User ID=" & UsuarioSql & ";Password=" & senhaSQL & ";Initial Catalog=" & NomeDoBanco & ";Data Source=" & Servidor

@@ -23,6 +23,19 @@ Public Class TelaPedidosTests
         Assert.Equal(1, tela.EMpresas.Código)
     End Sub
 
+    ''' <summary>A company of type POSTGRESQL (as CarregarEmpresas sets it) opens its server, not a file.</summary>
+    <Fact>
+    Public Sub EmpresaPostgreSqlNãoAbreArquivo()
+        Dim tela = AbrirTelaPedidos()
+        Try
+            TipoBcoDados = "POSTGRESQL"
+            tela.AbreBancoDados("1")
+            Assert.StartsWith("Provider=SQLOLEDB", ConnectionString)
+        Finally
+            TipoBcoDados = ""
+        End Try
+    End Sub
+
     ''' <summary>
     ''' A monitor that writes no reply (here one that can not start: its folder's lock is taken)
     ''' is an error reply after 10 s, with the retry prompt, not a screen that hangs for good.
