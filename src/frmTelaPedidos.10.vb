@@ -71,6 +71,7 @@ Partial Public Class frmTelaPedidos
                         txtPedNumTB1.Text = UltimoPedido1
                     Catch ex As Exception
                         MsgBox("Erro Atualizando Último Pedido em Status. " & Err.Description, MsgBoxStyle.Critical)
+                        Exit Sub
                     End Try
                 Else
                     MsgBox("Erro Verificando Último Pedido em Status. " & Err.Description, MsgBoxStyle.Critical)
@@ -299,7 +300,7 @@ Partial Public Class frmTelaPedidos
         Total = Total - TotalDesconto
         If TipoBcoDados = "SQL" Then
             If cboxOperacaoTB1.Text.ToUpper = "DEVOLUÇÃO" Then
-                MySql = MySql & TrocaPontoVirgula(TotalGeral) * -1
+                MySql = MySql & TrocaPontoVirgula(TotalGeral * -1)
                 Total = Total * -1
             Else
                 MySql = MySql & TrocaPontoVirgula(TotalGeral)

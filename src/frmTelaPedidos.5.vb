@@ -269,6 +269,7 @@ Partial Public Class frmTelaPedidos
                 ' If no 'Retirada' row exists, CodOperaçãoRetira keeps its previous value.
                 CodOperaçãoRetira = MyDR("códigooperação")
             End If
+            MyDR.Close()
         Catch ex As Exception
             MsgBox("Erro Durante Leitura do código da retira. " & Err.Description, MsgBoxStyle.OkOnly)
         End Try

@@ -59,6 +59,7 @@ Partial Public Class frmTelaPedidos
         Catch ex As Exception
             MsgBox("Erro Verificando Status do Pedido: " & Err.Description)
         End Try
+        MyDR.Close()
 
     End Sub
     ''' <summary>
@@ -94,13 +95,13 @@ Partial Public Class frmTelaPedidos
 
             If Me.ComboTipoPedido.Text = "" Then
                 MsgBox("Verificar Tipo de Pedido.", 16)
-                Me.cboxOperacaoTB1.Focus()
+                Me.ComboTipoPedido.Focus()
                 Exit Sub
             End If
 
             If Me.ComboStatus1.Text = "" Then
                 MsgBox("Verificar Status do Pedido", 16)
-                Me.cboxOperacaoTB1.Focus()
+                Me.ComboStatus1.Focus()
                 Exit Sub
             End If
 
@@ -277,6 +278,7 @@ Partial Public Class frmTelaPedidos
         MySql = " SELECT * frOM Permissao,usuario  WHERE permissao.idusuario = ? and usuario.idusuario=permissao.idusuario and  idfuncao=61"
 
         Try
+            If Conexao.State = ConnectionState.Open Then Conexao.Close()
             Conexao = New OleDb.OleDbConnection(ConnectionString)
             If Conexao.State = ConnectionState.Closed Then Conexao.Open()
             cmd = New OleDb.OleDbCommand(MySql, Conexao)
@@ -298,6 +300,8 @@ Partial Public Class frmTelaPedidos
 
         Catch ex As Exception
             MsgBox("Erro Durante Leitura de Permissões de Usuário: " & Err.Description)
+        Finally
+            MyDR.Close()
         End Try
 
     End Function

@@ -66,6 +66,7 @@ Partial Public Class frmTelaPedidos
                         txtPedNumTB1.Text = UltimoPedido1
                     Catch ex As Exception
                         MsgBox("Erro Atualizando Último Pedido em Status. " & Err.Description, MsgBoxStyle.Critical)
+                        Exit Sub
                     End Try
 
                 Else
@@ -338,7 +339,7 @@ Partial Public Class frmTelaPedidos
 
         If TipoBcoDados = "SQL" Then
             If cboxOperacaoTB1.Text.ToUpper = "DEVOLUÇÃO" Then
-                MySql = MySql & TrocaPontoVirgula(TotalFaltas) * -1
+                MySql = MySql & TrocaPontoVirgula(TotalFaltas * -1)
                 TotalPedido = TotalPedido * -1
             Else
                 MySql = MySql & TrocaPontoVirgula(TotalFaltas)
