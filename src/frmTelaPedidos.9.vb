@@ -131,8 +131,8 @@ Partial Public Class frmTelaPedidos
             MySql = "Insert into Pedidos(número,Lançamento,Produto,Cliente,Vendedor,qte,valor,Desconto,Custo,Data,pagto,operação,status,"
             MySql += "Hora, nome, transporte, condição, obs, SeuPedido, PerIcms, ValIcms,PerIpi,ValIpi,DataDeEntrega,Comissao,tabela,Representante,ComissRepres)"
             MySql = MySql & " Values(?, " & Linha & ", ?, ?, " & CodigoVendedorTB1 & ", -" & MyDR("qte") & "," ' no comando insert separamos os dados por virgula
-            MySql = MySql & "'" & VB6.Format(MyDR("valor"), "###,##0.00") & "','" & VB6.Format(MyDR("Desconto"), "###,##0.00") & "','" & VB6.Format(MyDR("Custo"), "###,##0.00") & "" ' valor,Desconto,Custo    o valor desconto inserimos em forma de reais e centavos, apos o desconto percentual ser calculado
-            MySql = MySql & "',#" & Format$(Today, "MM/dd/yyyy") & "#," & MyDR("pagto") & ", '2',?,'" & TimeOfDay & "',?," & CodigoTransportadoraTB1 & "" ' data,pagto,operação,status,Hora, nome, transporte,
+            MySql = MySql & "'" & VB6.Format(MyDR("valor"), "###,##0.00") & "','" & VB6.Format(MyDR("Desconto"), "###,##0.00") & "','" & VB6.Format(If(IsDBNull(MyDR("Custo")), 0, MyDR("Custo")), "###,##0.00") & "" ' valor,Desconto,Custo    o valor desconto inserimos em forma de reais e centavos, apos o desconto percentual ser calculado
+            MySql = MySql & "',#" & Format$(Today, "MM/dd/yyyy") & "#," & If(IsDBNull(MyDR("pagto")), "null", MyDR("pagto")) & ", '2',?,'" & TimeOfDay & "',?," & CodigoTransportadoraTB1 & "" ' data,pagto,operação,status,Hora, nome, transporte,
             MySql = MySql & "," & CondigoCondicaoPagtoTB1 & ",?,?,'" & MyDR("PerIcms") & "', '" & VB6.Format(MyDR("ValIcms"), "###,##0.00") & "'," ' condição, obs, SeuPedido,PerIcms, ValIcms,
             MySql = MySql & "'" & MyDR("PerIpi") & "','" & VB6.Format(MyDR("ValIpi"), "###,##0.00") & "', " & Vencimento & ",?,?" 'Ippi,ValIppi,DataDeEntrega,Comissao,tabela
             MySql = MySql & "," & CodigoDoRepresetante & ",?)" 'Representante,ComissRepres
@@ -164,7 +164,7 @@ Partial Public Class frmTelaPedidos
             MySql = "Insert into Pedidos(número,Lançamento,Produto,Cliente,Vendedor,qte,valor,Desconto,Data,pagto,operação,status,hora,nome,transporte,condição,obs,SeuPedido"
             MySql = MySql & ",PerIcms,ValIcms,PerIpi,ValIpi,DataDeEntrega,Comissao,tabela,Representante,ComissRepres)"
             MySql = MySql & "Values(?, 00000, 00000, ?," & CodigoVendedorTB1 & ",-" & TotalQte & ",'-" & VB6.Format(TotalValor - TotalDesconto, "###,##0.00") & "'"
-            MySql = MySql & ",'" & VB6.Format(TotalDesconto, "###,##0.00") & "',#" & Format$(Today, "MM/dd/yyyy") & "#," & MyDR("pagto") & ", '2',?,'" & TimeOfDay & "',?"
+            MySql = MySql & ",'" & VB6.Format(TotalDesconto, "###,##0.00") & "',#" & Format$(Today, "MM/dd/yyyy") & "#," & If(IsDBNull(MyDR("pagto")), "null", MyDR("pagto")) & ", '2',?,'" & TimeOfDay & "',?"
             MySql = MySql & "," & CodigoTransportadoraTB1 & "," & CondigoCondicaoPagtoTB1 & ",?,?, 0, 0,0,0," & Vencimento ' transporte,condição,obs, SeuPedido
             MySql = MySql & ",?,?," & CodigoDoRepresetante & ",?)"  ' comissão, tabela, 
             cmd = New OleDbCommand(MySql, Conexao)
