@@ -71,6 +71,7 @@ Partial Public Class frmTelaPedidos
                         txtPedNumTB1.Text = UltimoPedido1
                     Catch ex As Exception
                         MsgBox("Erro Atualizando Último Pedido em Status. " & Err.Description, MsgBoxStyle.Critical)
+                        Exit Sub
                     End Try
                 Else
                     MsgBox("Erro Verificando Último Pedido em Status. " & Err.Description, MsgBoxStyle.Critical)
@@ -102,6 +103,8 @@ Partial Public Class frmTelaPedidos
         PesoProduto = 0
         If TxtPesoBruto.Text = "" Then TxtPesoBruto.Text = 0
 
+        'itens e header numa transação: se um insert falha, nenhum fica gravado
+        Dim Transação = Conexao.BeginTransaction()
         While MyDR.Read
             Dim ItemParams As New ArrayList
             If IsDBNull(MyDR.Item("NotaFiscal")) Then
@@ -271,10 +274,13 @@ Partial Public Class frmTelaPedidos
                 For Each valor As Object In ItemParams
                     cmd.Parameters.AddWithValue("?", valor)
                 Next
+                cmd.Transaction = Transação
                 cmd.ExecuteNonQuery()
                 MeuLog.log(String.Format(Now & " - Pedido alterado: " & UltimoPedido1 & " PC: " & System.Environment.MachineName() & " Usuário: " & CódigoDoUsuário & " " & MySql), App_Path() & "LogPedidos.dat")
             Catch ex As Exception
                 MsgBox("Erro Gravando Item do Pedido: " & MyUltimoItemLanc & " " & Err.Description)
+                Transação.Rollback()
+                Exit Sub
             End Try
             TotalDesconto = TotalDesconto + MyDR.Item("desconto")
             TotalGeral = TotalGeral + MyDR.Item("qte")
@@ -284,8 +290,8 @@ Partial Public Class frmTelaPedidos
 
         'Grava Header do pedido
         Dim HeaderParams As New ArrayList
-        MySql = "Insert into Pedidos(número,Lançamento,Produto,Cliente,Vendedor,qte,valor,Desconto,Data,pagto,operação,status,hora,nome,transporte,condição,obs,SeuPedido,PerIcms,"
-        MySql = MySql & "ValIcms,PerIpi,ValIpi,Comissao,tabela,Representante,ComissRepres,DataDeEntrega,statuspedido,descrição2,tipopedido,acrescimo,faturar,faturado,faltas,volume,"
+        MySql = "Insert into Pedidos(número,Lançamento,Produto,Cliente,Vendedor,qte,valor,Desconto,Data,DataDeEntrega,operação,status,hora,nome,transporte,condição,obs,SeuPedido,PerIcms,"
+        MySql = MySql & "ValIcms,PerIpi,ValIpi,Comissao,tabela,Representante,ComissRepres,pagto,statuspedido,descrição2,tipopedido,acrescimo,faturar,faturado,faltas,volume,"
         MySql = MySql & "numnota,emissão,orçamento,pesobruto,comanda,flag,cupom,cancelado,CustoPedido,formapagto,alerta,impresso,OrdemDeCompra)"
         MySql = MySql & "Values(" & UltimoPedido1 & ", 0, '00000', ?,"
         HeaderParams.Add(MyCodCliente)
@@ -294,7 +300,7 @@ Partial Public Class frmTelaPedidos
         Total = Total - TotalDesconto
         If TipoBcoDados = "SQL" Then
             If cboxOperacaoTB1.Text.ToUpper = "DEVOLUÇÃO" Then
-                MySql = MySql & TrocaPontoVirgula(TotalGeral) * -1
+                MySql = MySql & TrocaPontoVirgula(TotalGeral * -1)
                 Total = Total * -1
             Else
                 MySql = MySql & TrocaPontoVirgula(TotalGeral)
@@ -316,7 +322,8 @@ Partial Public Class frmTelaPedidos
         If CheckBoxDataEntrega.Checked = False Then
             MySql = MySql & "null,"
         Else
-            MySql = MySql & DataEntrega.Value & ","
+            MySql = MySql & "?,"
+            HeaderParams.Add(DataEntrega.Value)
         End If
         MySql = MySql & Val(cboxOperacaoTB1.SelectedValue) & ",'0'"
         'pega data e hora do SO
@@ -393,10 +400,14 @@ Partial Public Class frmTelaPedidos
             For Each valor As Object In HeaderParams
                 cmd.Parameters.AddWithValue("?", valor)
             Next
+            cmd.Transaction = Transação
             cmd.ExecuteNonQuery()
+            Transação.Commit()
         Catch ex As Exception
             MsgBox("Erro Gravando Header do Pedido1. " & Err.Description)
-            MeuLog.log(String.Format(Now & " - Erro Gravando Header do Pedido1: " & UltimoPedido1 & " Erro: " & Err.Description & " " & Sql), App_Path() & "LogPedidos.dat")
+            MeuLog.log(String.Format(Now & " - Erro Gravando Header do Pedido1: " & UltimoPedido1 & " Erro: " & Err.Description & " " & MySql), App_Path() & "LogPedidos.dat")
+            Transação.Rollback()
+            Exit Sub
         End Try
         MeuLog.log(String.Format(Now & " - Pedido Gravado: " & UltimoPedido1 & " " & MySql), App_Path() & "LogPedidos.dat")
         Conexao.Close()

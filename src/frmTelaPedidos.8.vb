@@ -66,6 +66,7 @@ Partial Public Class frmTelaPedidos
                         txtPedNumTB1.Text = UltimoPedido1
                     Catch ex As Exception
                         MsgBox("Erro Atualizando Último Pedido em Status. " & Err.Description, MsgBoxStyle.Critical)
+                        Exit Sub
                     End Try
 
                 Else
@@ -99,6 +100,8 @@ Partial Public Class frmTelaPedidos
         If TxtPesoBruto.Text = "" Then
             TxtPesoBruto.Text = 0
         End If
+        ' Items and header are written in one transaction: when one insert fails, none is kept.
+        Dim Transação = Conexao.BeginTransaction()
         Do While MyDR.Read
             If IsDBNull(MyDR("NotaFiscal")) Then
                 MyNota = " "
@@ -308,10 +311,13 @@ Partial Public Class frmTelaPedidos
             Try
                 cmd = New OleDbCommand(MySql, Conexao)
                 cmd.CommandText = MySql
+                cmd.Transaction = Transação
                 cmd.ExecuteNonQuery()
                 MeuLog.log(String.Format(Now() & " - " & "Pedido alterado: " & UltimoPedido1 & " PC: " & Environment.MachineName & " Usuário: " & CódigoDoUsuário & " " & MySql), App_Path() & "LogPedidos.dat")
             Catch ex As Exception
                 MsgBox("Erro Gravando Item do Pedido: " & Item & " " & Err.Description, MsgBoxStyle.OkOnly)
+                Transação.Rollback()
+                Exit Sub
             End Try
 
             TotalDesconto = TotalDesconto + MyDR("desconto")
@@ -321,8 +327,8 @@ Partial Public Class frmTelaPedidos
 
         Loop
 
-        MySql = "Insert into Pedidos(número,Lançamento,Produto,Cliente,Vendedor,qte,valor,Desconto,Data,pagto,operação,status,hora,nome,transporte,condição,obs,SeuPedido,PerIcms,"
-        MySql = MySql & "ValIcms,PerIpi,ValIpi,Comissao,tabela,Representante,ComissRepres,DataDeEntrega,statuspedido,descrição2,tipopedido,acrescimo,faturar,faturado,faltas,volume,"
+        MySql = "Insert into Pedidos(número,Lançamento,Produto,Cliente,Vendedor,qte,valor,Desconto,Data,DataDeEntrega,operação,status,hora,nome,transporte,condição,obs,SeuPedido,PerIcms,"
+        MySql = MySql & "ValIcms,PerIpi,ValIpi,Comissao,tabela,Representante,ComissRepres,pagto,statuspedido,descrição2,tipopedido,acrescimo,faturar,faturado,faltas,volume,"
         MySql = MySql & "numnota,emissão,orçamento,pesobruto,comanda,flag,cupom,cancelado,CustoPedido,formapagto,alerta,impresso,OrdemDeCompra,OrdemServico,ocorrências,"
         MySql = MySql & "cep,rua,numero,complemento,bairro,cidade,estado,codmunicipio,comprador,OcDepartamento)"
 
@@ -333,7 +339,7 @@ Partial Public Class frmTelaPedidos
 
         If TipoBcoDados = "SQL" Then
             If cboxOperacaoTB1.Text.ToUpper = "DEVOLUÇÃO" Then
-                MySql = MySql & TrocaPontoVirgula(TotalFaltas) * -1
+                MySql = MySql & TrocaPontoVirgula(TotalFaltas * -1)
                 TotalPedido = TotalPedido * -1
             Else
                 MySql = MySql & TrocaPontoVirgula(TotalFaltas)
@@ -359,7 +365,7 @@ Partial Public Class frmTelaPedidos
         If CheckBoxDataEntrega.Checked = False Then
             MySql = MySql & "null,"
         Else
-            MySql = MySql & DataEntrega.Value & ","
+            MySql = MySql & "'" & If(TipoBcoDados = "SQL", ConverteDataSQL(DataEntrega.Value), CStr(DataEntrega.Value)) & "',"
         End If
 
         MySql = MySql & Val(cboxOperacaoTB1.SelectedValue) & ",'0'"
@@ -441,11 +447,15 @@ Partial Public Class frmTelaPedidos
 
         cmd = New OleDbCommand(MySql, Conexao)
         cmd.CommandText = MySql
+        cmd.Transaction = Transação
         Try
             cmd.ExecuteNonQuery()
+            Transação.Commit()
         Catch ex As Exception
             MsgBox("Erro Gravando Header do Pedido1. " & Err.Description, MsgBoxStyle.OkOnly)
-            MeuLog.log(String.Format(Now() & " - " & "Erro Gravando Header do Pedido1: " & UltimoPedido1 & " Erro: " & Err.Description & " " & Sql), App_Path() & "LogPedidos.dat")
+            MeuLog.log(String.Format(Now() & " - " & "Erro Gravando Header do Pedido1: " & UltimoPedido1 & " Erro: " & Err.Description & " " & MySql), App_Path() & "LogPedidos.dat")
+            Transação.Rollback()
+            Exit Sub
         End Try
         MeuLog.log(String.Format(Now() & " - " & "Pedido Gravado: " & UltimoPedido1 & " " & MySql), App_Path() & "LogPedidos.dat")
         Conexao.Close()

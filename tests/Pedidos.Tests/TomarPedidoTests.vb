@@ -131,7 +131,7 @@ Public Class TomarPedidoTests
         Itens()
         Digitar(tela.txtDescPercentualTB1, "4,52")
 
-        Assert.Equal("DESCONTO R$ 4,52 % SOBRE R$ 30,00", tela.DataGridviewPedido1.Rows(2).Cells("Descrição").Value)
+        Assert.Equal("DESCONTO 4,52 % SOBRE R$ 30,00", tela.DataGridviewPedido1.Rows(2).Cells("Descrição").Value)
         Assert.Equal("28,64", tela.lblTotalPedido.Text)
         Assert.Equal("1,36", tela.lblDescontoTB1.Text)
     End Sub
@@ -181,6 +181,28 @@ Public Class TomarPedidoTests
 
         Assert.Equal("24,00", tela.lblTotalPedido.Text)
         Assert.Equal({"Desconto Acima Do Permitido 10%", "Desconto Acima Do Permitido 10%"}, Mensagens)
+    End Sub
+
+    ''' <summary>A discount spread over the items ([Pedido] rateardesconto=S) too: above the limit only with the password.</summary>
+    <Fact>
+    Public Sub DescontoRateadoAcimaDoLimiteSóComASenha()
+        RatearDescontoINI = "S"
+        Itens()
+        QuandoAbrir(Of FrmSenhaMaster)(Sub(senha)
+                                           senha.TxtSenha.Text = "0000"
+                                           senha.Button1.PerformClick()
+                                       End Sub)
+        Digitar(tela.txtDescValorTB1, "6")
+        Assert.Equal("30,00", tela.lblTotalPedido.Text)
+
+        QuandoAbrir(Of FrmSenhaMaster)(Sub(senha)
+                                           senha.TxtSenha.Text = "1234"
+                                           senha.Button1.PerformClick()
+                                       End Sub)
+        Digitar(tela.txtDescPercentualTB1, "20")
+
+        Assert.Equal("24,00", tela.lblTotalPedido.Text)
+        Assert.Equal(2, tela.DataGridviewPedido1.Rows.Count)
     End Sub
 
     ''' <summary>A deleted item leaves a gap: the next one is numbered after the highest.</summary>
@@ -265,6 +287,34 @@ Public Class TomarPedidoTests
         Assert.Empty(Mensagens)
     End Sub
 
+    <Fact>
+    Public Sub DataDeEntregaGravadaNoCabeçalho()
+        Itens()
+        tela.CheckBoxDataEntrega.Checked = True
+        tela.DataEntrega.Value = New Date(2027, 1, 5)
+        tela.btnSalvar.PerformClick()
+
+        Assert.Equal(New Date(2027, 1, 5), Valores(Of Date)("select DataDeEntrega from pedidos where número = 1 and lançamento = 0").Single())
+        Assert.Equal(0L, Valores(Of Long)("select count(pagto) from pedidos where número = 1").Single())
+    End Sub
+
+    ''' <summary>
+    ''' An insert that fails (here refused by a trigger), of an item or of the header, leaves no
+    ''' part of the order written; its items stay on the screen for another try.
+    ''' </summary>
+    <Theory>
+    <InlineData(2)>
+    <InlineData(0)>
+    Public Sub PedidoQueFalhaAoGravarNãoFicaPelaMetade(lançamento As Integer)
+        Gravar("create trigger falha before insert on pedidos when new.lançamento = " & lançamento & " begin select raise(abort, 'falha'); end")
+        Itens()
+        tela.btnSalvar.PerformClick()
+
+        Assert.Equal(0L, Valores(Of Long)("select count(*) from pedidos").Single())
+        Assert.StartsWith("Erro Gravando", Mensagens.Single())
+        Assert.Equal(2, tela.DataGridviewPedido1.Rows.Count)
+    End Sub
+
     ''' <summary>A saved order opened again and refused for its volumes keeps its rows.</summary>
     <Fact>
     Public Sub VendaRecusadaAoRegravarContinuaGravada()
@@ -314,6 +364,35 @@ Public Class TomarPedidoTests
         Assert.Equal("30,00", tela.lblTotalPedido.Text)
         Assert.Equal("BRUNO LIMA", tela.txtNomeCliTB1.Text)
         Assert.True(tela.radioAprovado_TB1.Checked)
+    End Sub
+
+    ''' <summary>Printing on A4 two copies, asked for each, prints the quote (as a PDF beside the program).</summary>
+    <Fact>
+    Public Sub OrçamentoImpressoEmA4DuasViasPerguntando()
+        ImprimirINI = "S" : ImprimirA4 = "PDF" : ImprimirCopiaINI = "S" : PerguntarImprimirINI = "S"
+        Dim pdf = App_Path() & "orcamento-" & Environment.MachineName & "-3.pdf"
+        IO.File.Delete(pdf)
+        tela.cboxOperacaoTB1.Text = "Orçamento"
+        Itens()
+        tela.btnSalvar.PerformClick()
+
+        Assert.True(IO.File.Exists(pdf))
+    End Sub
+
+    ''' <summary>A quote saved again whose header can not be written (refused by a trigger) stays as it was.</summary>
+    <Fact>
+    Public Sub OrçamentoQueFalhaAoRegravarContinuaGravado()
+        tela.cboxOperacaoTB1.Text = "Orçamento"
+        Itens()
+        tela.btnSalvar.PerformClick()
+        tela.cboxOperacaoTB1.Text = "Orçamento"
+        Digitar(tela.txtPedNumTB1, "3")
+        Item("P3", "1")
+        Gravar("create trigger falha before insert on orçamentos begin select raise(abort, 'falha'); end")
+        tela.btnSalvar.PerformClick()
+
+        Assert.Equal({"P1", "P2"}, Valores(Of String)("select produto from orça_itens where número = 3 order by lançamento"))
+        Assert.Equal(1L, Valores(Of Long)("select count(*) from orçamentos where número = 3").Single())
     End Sub
 
     ''' <summary>Lists are cleared also from a row other than their first (Mono takes them back there).</summary>
