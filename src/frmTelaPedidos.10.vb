@@ -103,7 +103,7 @@ Partial Public Class frmTelaPedidos
         PesoProduto = 0
         If TxtPesoBruto.Text = "" Then TxtPesoBruto.Text = 0
 
-        'itens e header numa transação: se um insert falha, nenhum fica gravado
+        ' Items and header are written in one transaction: when one insert fails, none is kept.
         Dim Transação = Conexao.BeginTransaction()
         While MyDR.Read
             Dim ItemParams As New ArrayList
