@@ -143,6 +143,11 @@ Public Class TomarPedidoTests
     <Fact>
     Public Sub DescontoRateadoNosItens()
         RatearDescontoINI = "S"
+        ' On an empty order any discount is above the limit: the supervisor lets it through.
+        QuandoAbrir(Of FrmSenhaMaster)(Sub(senha)
+                                           senha.TxtSenha.Text = "1234"
+                                           senha.Button1.PerformClick()
+                                       End Sub)
         Digitar(tela.txtDescValorTB1, "1")
         Assert.Equal("0,00", tela.lblTotalPedido.Text)
 
