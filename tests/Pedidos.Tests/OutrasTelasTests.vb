@@ -66,14 +66,7 @@ Public Class OutrasTelasTests
         PedidoGravado(2, 0D, "", "B2", 1D, 30D, "C3", 3D, 1.5D)
         PedidoGravado(3, 0D, "", "A1", 1D, 10D)
         Gravar("update status set PedidoVenda = 3")
-        QuandoAbrir(Of FrmAgrupar)(Sub(f)
-                                  For Each número In {"1", "2", "3"}
-                                      f.NúmeroPedido.Text = número
-                                      f.Button1.PerformClick()
-                                  Next
-                                  f.Button2.PerformClick()
-                              End Sub)
-        Disparar(tela.Label34, "OnClick", EventArgs.Empty)
+        Agrupar(tela, "1", "2", "3")
 
         Dim novo As List(Of Model.Pedidos) = New BLL.Pedidos().ConsultarPedidoItens("4")
         Assert.Equal("4", tela.txtPedNumTB1.Text)
@@ -92,17 +85,22 @@ Public Class OutrasTelasTests
         PedidoGravado(2, 0D, "")
         Gravar("update status set PedidoVenda = 2")
         EscreveIni("Pedido", "ExcluirPedidosAgrupados", "S")
+        Agrupar(tela, "1", "2")
+
+        Assert.Equal("Erro inserindo itens do pedido: 2 no agrupamento.", Mensagens(0))
+        Assert.NotNull(New BLL.Pedidos().ConsultarItensdoPedidolançamento("1"))
+    End Sub
+
+    ''' <summary>F5 Agrupar on the main screen: the orders typed one by one, then Agrupar.</summary>
+    Private Shared Sub Agrupar(tela As frmTelaPedidos, ParamArray números() As String)
         QuandoAbrir(Of FrmAgrupar)(Sub(f)
-                                  For Each número In {"1", "2"}
+                                  For Each número In números
                                       f.NúmeroPedido.Text = número
                                       f.Button1.PerformClick()
                                   Next
                                   f.Button2.PerformClick()
                               End Sub)
         Disparar(tela.Label34, "OnClick", EventArgs.Empty)
-
-        Assert.Equal("Erro inserindo itens do pedido: 2 no agrupamento.", Mensagens(0))
-        Assert.NotNull(New BLL.Pedidos().ConsultarItensdoPedidolançamento("1"))
     End Sub
 
     ''' <summary>Enter formats a number and passes over a box left empty.</summary>

@@ -144,10 +144,7 @@ Public Class TomarPedidoTests
     Public Sub DescontoRateadoNosItens()
         RatearDescontoINI = "S"
         ' On an empty order any discount is above the limit: the supervisor lets it through.
-        QuandoAbrir(Of FrmSenhaMaster)(Sub(senha)
-                                           senha.TxtSenha.Text = "1234"
-                                           senha.Button1.PerformClick()
-                                       End Sub)
+        SupervisorDigita("1234")
         Digitar(tela.txtDescValorTB1, "1")
         Assert.Equal("0,00", tela.lblTotalPedido.Text)
 
@@ -170,18 +167,12 @@ Public Class TomarPedidoTests
     <Fact>
     Public Sub DescontoAcimaDoLimiteSóComASenha()
         Itens()
-        QuandoAbrir(Of FrmSenhaMaster)(Sub(senha)
-                                           senha.TxtSenha.Text = "0000"
-                                           senha.Button1.PerformClick()
-                                       End Sub)
+        SupervisorDigita("0000")
         Digitar(tela.txtDescValorTB1, "6")
         Assert.Equal(2, tela.DataGridviewPedido1.Rows.Count)
         Assert.Equal("30,00", tela.lblTotalPedido.Text)
 
-        QuandoAbrir(Of FrmSenhaMaster)(Sub(senha)
-                                           senha.TxtSenha.Text = "1234"
-                                           senha.Button1.PerformClick()
-                                       End Sub)
+        SupervisorDigita("1234")
         Digitar(tela.txtDescValorTB1, "6")
 
         Assert.Equal("24,00", tela.lblTotalPedido.Text)
@@ -193,21 +184,23 @@ Public Class TomarPedidoTests
     Public Sub DescontoRateadoAcimaDoLimiteSóComASenha()
         RatearDescontoINI = "S"
         Itens()
-        QuandoAbrir(Of FrmSenhaMaster)(Sub(senha)
-                                           senha.TxtSenha.Text = "0000"
-                                           senha.Button1.PerformClick()
-                                       End Sub)
+        SupervisorDigita("0000")
         Digitar(tela.txtDescValorTB1, "6")
         Assert.Equal("30,00", tela.lblTotalPedido.Text)
 
-        QuandoAbrir(Of FrmSenhaMaster)(Sub(senha)
-                                           senha.TxtSenha.Text = "1234"
-                                           senha.Button1.PerformClick()
-                                       End Sub)
+        SupervisorDigita("1234")
         Digitar(tela.txtDescPercentualTB1, "20")
 
         Assert.Equal("24,00", tela.lblTotalPedido.Text)
         Assert.Equal(2, tela.DataGridviewPedido1.Rows.Count)
+    End Sub
+
+    ''' <summary>The supervisor types this password in the dialog the discount opens, and confirms.</summary>
+    Private Shared Sub SupervisorDigita(senha As String)
+        QuandoAbrir(Of FrmSenhaMaster)(Sub(f)
+                                           f.TxtSenha.Text = senha
+                                           f.Button1.PerformClick()
+                                       End Sub)
     End Sub
 
     ''' <summary>A deleted item leaves a gap: the next one is numbered after the highest.</summary>
