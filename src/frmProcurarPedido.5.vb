@@ -74,6 +74,7 @@ Partial Public Class frmProcurarPedido
                 ' written for that click; Excel is ended first.
                 If Pedidos Is Nothing Then
                     MsgBox("Pedido não localizado: " & DataGridProcuraPed.Rows(row.Index).Cells("pedido").Value, vbCritical)
+                    WB.Close(False)
                     l_excel.Quit()
                     Me.Cursor = Cursors.Default
                     Exit Sub
@@ -84,6 +85,7 @@ Partial Public Class frmProcurarPedido
                     Produtos = OProdutos.ConsultarProdutoPorCódigo(Pedidos(n).produto)
                     If Produtos Is Nothing Then
                         MsgBox("Produto: " & Pedidos(n).produto & " não encontrado.", vbCritical)
+                        WB.Close(False)
                         l_excel.Quit()
                         Me.Cursor = Cursors.Default
                         Exit Sub
@@ -145,6 +147,7 @@ Partial Public Class frmProcurarPedido
         Catch ex As Exception
             ' A failed save shows the error alone and ends Excel.
             MsgBox("Erro: " & Err.Description, vbOKOnly)
+            WB.Close(False)
             l_excel.Quit()
             Me.Cursor = Cursors.Default
             Exit Sub

@@ -82,6 +82,7 @@ Partial Public Class frmProcurarPedido
                 ' ends the export, as a missing order or product does, and Excel with it.
                 If cliente Is Nothing Then
                     MsgBox("Erro na leitura do cliente.", vbCritical)
+                    oWkBk.Close(False)
                     oApp.Quit()
                     Cursor = Cursors.Default
                     Exit Sub
@@ -95,6 +96,7 @@ Partial Public Class frmProcurarPedido
                     MsgBox("Pedido não localizado: " & DataGridProcuraPed.Rows(rowselect.Index).Cells("pedido").Value,
                            vbCritical)
                     ' Leaving here skips the save, so no file is written.
+                    oWkBk.Close(False)
                     oApp.Quit()
                     Cursor = Cursors.Default
                     Exit Sub
@@ -104,6 +106,7 @@ Partial Public Class frmProcurarPedido
                         Produtos = oProdutos.ConsultarProdutoPorCódigo(Pedidos.Item(x).produto)
                         If Produtos Is Nothing Then
                             MsgBox("Produto: " & Pedidos.Item(x).produto & " não encontrado.", vbCritical)
+                            oWkBk.Close(False)
                             oApp.Quit()
                             Cursor = Cursors.Default
                             Exit Sub
@@ -122,6 +125,7 @@ Partial Public Class frmProcurarPedido
                         Produtos = oProdutos.ConsultarProdutoPorCódigo(Pedidos.Item(x).produto)
                         If Produtos Is Nothing Then
                             MsgBox("Produto: " & Pedidos.Item(x).produto & " não encontrado.", vbCritical)
+                            oWkBk.Close(False)
                             oApp.Quit()
                             Cursor = Cursors.Default
                             Exit Sub
@@ -310,6 +314,7 @@ Partial Public Class frmProcurarPedido
         Catch ex As Exception
             ' A failed save shows the error alone and ends Excel.
             MsgBox("Erro: " & Err.Description)
+            oWkBk.Close(False)
             oApp.Quit()
             Cursor = Cursors.Default
             Exit Sub

@@ -60,6 +60,7 @@ Partial Public Class frmProcurarPedido
                 ' missing ends the export, as a missing order or product does, and Excel with it.
                 If cliente Is Nothing Then
                     MsgBox("Erro na leitura do cliente.", MsgBoxStyle.Critical)
+                    xlWorkBook.Close(False)
                     xlApp.Quit()
                     Me.Cursor = Cursors.Default
                     Exit Sub
@@ -68,6 +69,7 @@ Partial Public Class frmProcurarPedido
                 Endereço = oEndereço.ConsultarEndereçoPorCódigo(CStr(DataGridProcuraPed.Rows(row.Index).Cells("código").Value), CStr(1))
                 If Endereço Is Nothing Then
                     MsgBox("Erro na leitura do endereço do cliente.", MsgBoxStyle.Critical)
+                    xlWorkBook.Close(False)
                     xlApp.Quit()
                     Me.Cursor = Cursors.Default
                     Exit Sub
@@ -76,6 +78,7 @@ Partial Public Class frmProcurarPedido
                 Pedidos = Opedidos.ConsultarPedidoItens(CStr(DataGridProcuraPed.Rows(row.Index).Cells("pedido").Value))
                 If Pedidos Is Nothing Then
                     MsgBox("Pedido não localizado: " & DataGridProcuraPed.Rows(row.Index).Cells("pedido").Value, MsgBoxStyle.Critical)
+                    xlWorkBook.Close(False)
                     xlApp.Quit()
                     Me.Cursor = Cursors.Default
                     Exit Sub
@@ -96,6 +99,7 @@ Partial Public Class frmProcurarPedido
                     Produtos = OProdutos.ConsultarProdutoPorCódigo(Pedidos(i).produto)
                     If Produtos Is Nothing Then
                         MsgBox("Produto: " & Pedidos(i).produto & " não encontrado.", MsgBoxStyle.Critical)
+                        xlWorkBook.Close(False)
                         xlApp.Quit()
                         Me.Cursor = Cursors.Default
                         Exit Sub
@@ -106,6 +110,7 @@ Partial Public Class frmProcurarPedido
                     Produtos = OProdutos.ConsultarProdutoPorCódigo(Pedidos(i).produto)
                     If Produtos Is Nothing Then
                         MsgBox("Produto: " & Pedidos(i).produto & " não encontrado.", MsgBoxStyle.Critical)
+                        xlWorkBook.Close(False)
                         xlApp.Quit()
                         Me.Cursor = Cursors.Default
                         Exit Sub
@@ -174,6 +179,7 @@ Partial Public Class frmProcurarPedido
         Catch ex As Exception
             ' A failed save shows the error alone and ends Excel.
             MsgBox("Erro: " & Err.Description, MsgBoxStyle.OkOnly)
+            xlWorkBook.Close(False)
             xlApp.Quit()
             Me.Cursor = Cursors.Default
             Exit Sub

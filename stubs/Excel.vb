@@ -26,14 +26,26 @@ Namespace Global.Microsoft.Office.Interop.Excel
     End Enum
 
     Public Class Application
+        ''' <summary>The instances started and not ended (in Windows, an Excel process each).</summary>
+        Friend Shared ReadOnly EmExecução As New List(Of Application)
+
         Public Property Visible As Boolean
         Public ReadOnly Property Workbooks As New Workbooks
 
-        ''' <summary>Ends Excel: workbooks still open are closed without saving.</summary>
+        Public Sub New()
+            EmExecução.Add(Me)
+        End Sub
+
+        ''' <summary>
+        ''' Ends Excel. With a workbook still open and not saved, Excel first asks whether to save it,
+        ''' in a window nobody sees when Excel is hidden, and goes on running.
+        ''' </summary>
         Public Sub Quit()
+            If Workbooks.Abertas.Exists(Function(pasta) Not pasta.Salva) Then Return
             For Each pasta As Workbook In Workbooks.Abertas.ToArray()
                 pasta.Close()
             Next
+            EmExecução.Remove(Me)
         End Sub
     End Class
 
@@ -68,9 +80,14 @@ Namespace Global.Microsoft.Office.Interop.Excel
                           Optional WriteResPassword As Object = Nothing, Optional ReadOnlyRecommended As Object = Nothing,
                           Optional CreateBackup As Object = Nothing, Optional AccessMode As XlSaveAsAccessMode = XlSaveAsAccessMode.xlNoChange)
             Pacote.SaveAs(New IO.FileInfo(Filename))
+            Salva = True
         End Sub
 
-        Public Sub Close()
+        ''' <summary>Saved since it was made (SaveAs).</summary>
+        Friend Salva As Boolean
+
+        ''' <summary>False as SaveChanges closes it unsaved, with no question.</summary>
+        Public Sub Close(Optional SaveChanges As Object = Nothing)
             Pacote.Dispose()
             Lista.Abertas.Remove(Me)
         End Sub

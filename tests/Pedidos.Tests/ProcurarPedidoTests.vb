@@ -513,7 +513,7 @@ Public Class ProcurarPedidoTests
         Exportações("Erro Verificando Último número da cotação em Status.", cotação)
     End Sub
 
-    ''' <summary>Each export shows this warning alone and stops: the cursor back, no file written.</summary>
+    ''' <summary>Each export shows this warning alone and stops: the cursor back, no file written, Excel ended.</summary>
     Private Sub Exportações(aviso As String, ParamArray exportar() As Action)
         For Each exportação In exportar
             Mensagens.Clear()
@@ -521,6 +521,7 @@ Public Class ProcurarPedidoTests
             Assert.StartsWith(aviso, Mensagens.Single())
             Assert.Equal(Cursors.Default, Procura.Cursor)
             Assert.False(Directory.Exists(App_Path() & "arquivos"))
+            Assert.Empty(Microsoft.Office.Interop.Excel.Application.EmExecução)
         Next
     End Sub
 
