@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Configuration
 Public Class Conexiones
     Protected c As New SqlConnection
-    Public Event Err(descipcion As String)
+    Public Event Err(descripcion As String)
     ' función para conectar
     Public Function Conectar(Optional ByVal CadenaConexion = Nothing)
         Dim cadena As String

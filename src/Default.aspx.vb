@@ -23,8 +23,7 @@ Public Class _Default
         GridView1.Columns(4).ItemStyle.HorizontalAlign = HorizontalAlign.Right
 
         ' CARGAR GRID CON PRODUCTOS DEL PEDIDO Y COMBOS CORRESPONDIENTES
-        Dim dtPedido As New DataTable
-        dtPedido = Man.VerPedido(NuPedido)
+        Dim dtPedido As DataTable = Man.VerPedido(NuPedido)
 
         GridView1.DataSource = dtPedido
         GridView1.DataBind()

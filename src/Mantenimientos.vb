@@ -8,7 +8,7 @@ Public Class Mantenimientos
     ''' This event hides the base Err, so errors raised inside Desconectar go to the base event, not
     ''' to handlers on this one.
     ''' </summary>
-    Public Event Err(descipcion As String)
+    Public Event Err(descripcion As String)
     ' Filtro 
     Public Function VerPedido(NuPedido As String) As DataTable
         Try
@@ -19,10 +19,10 @@ Public Class Mantenimientos
 
             comm = New SqlConnection(cadena)
             comm.Open()
-            Dim dtPedido As SqlCommand = New SqlCommand(strsql, comm)
-            dtPedido.CommandType = CommandType.Text
-            dtPedido.Parameters.AddWithValue("@PedidoId", NuPedido)
-            Dim readerDet As SqlDataReader = dtPedido.ExecuteReader
+            Dim cmdPedido As SqlCommand = New SqlCommand(strsql, comm)
+            cmdPedido.CommandType = CommandType.Text
+            cmdPedido.Parameters.AddWithValue("@PedidoId", NuPedido)
+            Dim readerDet As SqlDataReader = cmdPedido.ExecuteReader
             Dim dt As New DataTable
             ' All rows are read into the table before Finally closes the connection.
             dt.Load(readerDet)
@@ -120,8 +120,8 @@ Public Class Mantenimientos
         Try
             ' Same result rules as Insertar.
             If Conectar() Then
-                Dim insertar As New SqlCommand(consulta, c)
-                insertar.ExecuteNonQuery()
+                Dim cmdActualizar As New SqlCommand(consulta, c)
+                cmdActualizar.ExecuteNonQuery()
                 resultado = True
             Else
                 resultado = False
@@ -143,8 +143,8 @@ Public Class Mantenimientos
         Try
             ' Same result rules as Insertar.
             If Conectar() Then
-                Dim insertar As New SqlCommand(consulta, c)
-                insertar.ExecuteNonQuery()
+                Dim cmdEliminar As New SqlCommand(consulta, c)
+                cmdEliminar.ExecuteNonQuery()
                 resultado = True
             Else
                 resultado = False
