@@ -86,7 +86,7 @@ Partial Public Class frmProcurarPedido
     Private Sub txtFiltroProcura_MouseDown(sender As Object, e As MouseEventArgs) Handles txtFiltroProcura.MouseDown
     End Sub
 
-    Private Sub Button1_Click_2(sender As Object, e As EventArgs) Handles BtnLog.Click
+    Private Sub BtnLog_Click(sender As Object, e As EventArgs) Handles BtnLog.Click
         LogStatus.Show()
     End Sub
     ''' <summary>

@@ -11,7 +11,7 @@ Partial Public Class frmProcurarPedido
 
     Dim NúmeroCotação As Double
 
-    Private Sub Button1_Click_3(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If DataGridProcuraPed.SelectedRows.Count = 0 Then
             MsgBox("Selecionar linhas para gerar cotação.", vbInformation)
             Exit Sub
