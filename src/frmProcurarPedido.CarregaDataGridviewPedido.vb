@@ -160,9 +160,7 @@ Partial Public Class frmProcurarPedido
         Next
     End Sub
     Public Sub VerificaStatusPedido()
-        ' A state of 0 is ConnectionState.Closed, so a new connection is opened only when the
-        ' current one is closed.
-        If Conexao.State = 0 Then
+        If Conexao.State = ConnectionState.Closed Then
             Conexao = New OleDbConnection(ConnectionString)
             Conexao.Open()
         End If
@@ -188,7 +186,7 @@ Partial Public Class frmProcurarPedido
     End Sub
     Public Sub chamaDataGridViewOrçamentos()
 
-        If Conexao.State = 0 Then
+        If Conexao.State = ConnectionState.Closed Then
             Conexao.Open()
         End If
         If cboxFiltroClass.Text = "Data" Then

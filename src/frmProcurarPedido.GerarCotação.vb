@@ -175,8 +175,7 @@ Partial Public Class frmProcurarPedido
     ''' failure NúmeroCotação keeps its previous value.
     ''' </summary>
     Sub VerificarCotação()
-        ' State 0 is ConnectionState.Closed.
-        If Conexao.State = 0 Then Conexao.Open()
+        If Conexao.State = ConnectionState.Closed Then Conexao.Open()
         Sql = "Select checkout from status"
         cmd = New OleDbCommand(Sql, Conexao)
         MyDR = cmd.ExecuteReader
