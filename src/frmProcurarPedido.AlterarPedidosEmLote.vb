@@ -225,12 +225,12 @@ Partial Public Class frmProcurarPedido
             ListaDePedidosSelecionados.Clear()
             ListaDePedidosAgrupados.Clear()
             If DataGridProcuraPed.SelectedRows.Count > 1 Then
-                Dim PedidoUnico As String
+                Dim ClienteUnico As String
                 ' Column 1 must match the current row's value in every selected row. Column 0
                 ' holds the order number that is collected.
-                PedidoUnico = DataGridProcuraPed.CurrentRow.Cells(1).Value
+                ClienteUnico = DataGridProcuraPed.CurrentRow.Cells(1).Value
                 For Each linha As DataGridViewRow In DataGridProcuraPed.SelectedRows
-                    If PedidoUnico <> linha.Cells(1).Value Then
+                    If ClienteUnico <> linha.Cells(1).Value Then
                         MsgBox("Não é possível imprimir pedidos de clientes diferentes!", vbExclamation, "ATENÇÃO!")
                         ListaDePedidosSelecionados.Clear()
                         Exit Sub
