@@ -41,9 +41,9 @@ Partial Public Class frmProcurarPedido
         Dim mValorFrete As Decimal
         Dim mValorPedidoS As Decimal
         ' Used for the freight and total rows.
-        Dim corBranco As Long = RGB(255, 194, 34)
+        Dim corAmarelo As Long = RGB(255, 194, 34)
         ' Used for item rows.
-        Dim corAzul As Long = RGB(147, 219, 112)
+        Dim corVerde As Long = RGB(147, 219, 112)
         Dim corLaranja As Long = RGB(255, 165, 0)
         Dim corCinza As Long = RGB(211, 211, 211)
         Dim cFrete As String
@@ -150,7 +150,7 @@ Partial Public Class frmProcurarPedido
                                 oWsht.Range("G" & lnLinha).Value =
                                     FormatNumber(Pedidos.Item(x).qte * Pedidos.Item(x).valor, 2)
                                 oWsht.Range("H" & lnLinha).Value = " "
-                                oWsht.Range("C" & lnLinha & ":J" & lnLinha).Interior.Color = corAzul
+                                oWsht.Range("C" & lnLinha & ":J" & lnLinha).Interior.Color = corVerde
                                 oWsht.Range("H" & lnLinha).Value = " "
                                 ' The share is only written when the order has freight. If the
                                 ' total equals the freight, the base is zero and the Decimal
@@ -182,7 +182,7 @@ Partial Public Class frmProcurarPedido
                                     oWsht.Range("H" & lnLinha).Value = " "
                                     oWsht.Range("I" & lnLinha).Value = " "
                                     oWsht.Range("J" & lnLinha).Value = " "
-                                    oWsht.Range("C" & lnLinha & ":J" & lnLinha).Interior.Color = corBranco
+                                    oWsht.Range("C" & lnLinha & ":J" & lnLinha).Interior.Color = corAmarelo
                                 Else
                                     oWsht.Range("C" & lnLinha).Value = Produtos.estoque_descrição
                                     oWsht.Range("D" & lnLinha).Value = Pedidos.Item(x).qte
@@ -197,7 +197,7 @@ Partial Public Class frmProcurarPedido
                                         oWsht.Range("J" & lnLinha).Value =
                                             FormatNumber(((mValorItem / mValorPedidoS) * mValorFrete), 2)
                                     End If
-                                    oWsht.Range("C" & lnLinha & ":J" & lnLinha).Interior.Color = corAzul
+                                    oWsht.Range("C" & lnLinha & ":J" & lnLinha).Interior.Color = corVerde
                                 End If
 
                                 oWsht.Range("E" & lnLinha).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
@@ -232,7 +232,7 @@ Partial Public Class frmProcurarPedido
                                 oWsht.Range("I" & lnLinha).Value = FormatNumber(((mValorItem / mValorPedidoS) * 100), 2)
                                 oWsht.Range("J" & lnLinha).Value = FormatNumber(((mValorItem / mValorPedidoS) * mValorFrete), 2)
                             End If
-                            oWsht.Range("C" & lnLinha & ":J" & lnLinha).Interior.Color = corBranco
+                            oWsht.Range("C" & lnLinha & ":J" & lnLinha).Interior.Color = corAmarelo
                             oWsht.Range("F" & lnLinha).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                             oWsht.Range("C" & lnLinha & ":J" & lnLinha).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
                             oWsht.Range("C" & lnLinha & ":J" & lnLinha).Borders.Weight = Excel.XlBorderWeight.xlThin
@@ -241,7 +241,7 @@ Partial Public Class frmProcurarPedido
                         End With
                     End If
                     ' The total row spans C to G only.
-                    oWsht.Range("C" & lnLinha & ":G" & lnLinha).Interior.Color = corBranco
+                    oWsht.Range("C" & lnLinha & ":G" & lnLinha).Interior.Color = corAmarelo
                     ' Reset after its last use for this order, so a following order without
                     ' freight does not inherit it.
                     mValorFrete = 0
