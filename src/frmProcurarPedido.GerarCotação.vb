@@ -64,7 +64,7 @@ Partial Public Class frmProcurarPedido
         ' number across all selected orders. For example, the third item written goes to row 4 as
         ' item 3.
         Z = 1
-        Dim l_x As String
+        Dim arquivo As String
         ' All grid rows are walked and tested for Selected, so items follow grid order, not the
         ' order in which rows were clicked.
         For Each row As DataGridViewRow In DataGridProcuraPed.Rows
@@ -133,15 +133,15 @@ Partial Public Class frmProcurarPedido
             ' the date and colons in the time are removed because Windows file names cannot hold
             ' them.
             If Fu_le_Meuini("produtos", "VersaoExcel", 10).Trim = "" Then
-                l_x = App_Path() & "arquivos\cotação\cotação-" & NúmeroCotação & "-" & Replace(Today, "/", "-") & "-" & Replace(TimeOfDay, ":", "") & ".xlsx"
+                arquivo = App_Path() & "arquivos\cotação\cotação-" & NúmeroCotação & "-" & Replace(Today, "/", "-") & "-" & Replace(TimeOfDay, ":", "") & ".xlsx"
             Else
                 If Fu_le_Meuini("produtos", "VersaoExcel", 10).Trim = "2003" Then
-                    l_x = App_Path() & "arquivos\cotação-" & NúmeroCotação & "-" & Replace(Today, "/", "-") & "-" & Replace(TimeOfDay, ":", "") & "-pedido.xls"
+                    arquivo = App_Path() & "arquivos\cotação-" & NúmeroCotação & "-" & Replace(Today, "/", "-") & "-" & Replace(TimeOfDay, ":", "") & "-pedido.xls"
                 Else
-                    l_x = App_Path() & "arquivos\cotação" & NúmeroCotação & "-" & Replace(Today, "/", "-") & "-" & Replace(TimeOfDay, ":", "") & "-pedido.xlsx"
+                    arquivo = App_Path() & "arquivos\cotação" & NúmeroCotação & "-" & Replace(Today, "/", "-") & "-" & Replace(TimeOfDay, ":", "") & "-pedido.xlsx"
                 End If
             End If
-            WB.SaveAs(l_x)
+            WB.SaveAs(arquivo)
 
             WB.Close()
         Catch ex As Exception
@@ -156,9 +156,9 @@ Partial Public Class frmProcurarPedido
         MsgBox("Operação concluída.", MsgBoxStyle.Information)
 
         ' The file is opened only if it exists on disk.
-        If File.Exists(l_x) Then
+        If File.Exists(arquivo) Then
             Try
-                Process.Start(l_x)
+                Process.Start(arquivo)
             Catch ex As Exception
                 MsgBox("Arquivo não localizado.", MsgBoxStyle.Critical)
             End Try
