@@ -282,10 +282,10 @@ Partial Public Class frmProcurarPedido
             End If
         Next
 
-        Const garantir As String = "arquivos"
+        Const pasta As String = "arquivos"
         ' App_Path is joined without a separator, so it must end with one.
-        If Not (System.IO.Directory.Exists((ModuloPedidos.App_Path() & garantir))) Then
-            System.IO.Directory.CreateDirectory((ModuloPedidos.App_Path() & garantir))
+        If Not (System.IO.Directory.Exists((ModuloPedidos.App_Path() & pasta))) Then
+            System.IO.Directory.CreateDirectory((ModuloPedidos.App_Path() & pasta))
         End If
 
         If Not (System.IO.Directory.Exists(ModuloPedidos.App_Path() & "arquivos\pedidos")) Then
