@@ -9,13 +9,13 @@ Partial Public Class frmProcurarPedido
 #Region "Designer"
 
     Private Sub frmProcurarPedido_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        Dim bad As New Rectangle(0, 0, Me.Width, Me.Height)
+        Dim rect As New Rectangle(0, 0, Me.Width, Me.Height)
         ' Fills the whole form from top to bottom with the gradient.
-        Dim gb As Brush = New System.Drawing.Drawing2D.LinearGradientBrush(bad,
+        Dim gb As Brush = New System.Drawing.Drawing2D.LinearGradientBrush(rect,
                                                                            Color.GhostWhite, 'Start Color to fade from
                                                                            Color.CadetBlue, 'End Color to fade to
                                                                            Drawing2D.LinearGradientMode.Vertical) 'Direction of gradiant
-        e.Graphics.FillRectangle(gb, bad) 'Set background to the gradiant
+        e.Graphics.FillRectangle(gb, rect) 'Set background to the gradiant
     End Sub
 
 #End Region
