@@ -66,7 +66,7 @@ Partial Public Class frmProcurarPedido
                     Exit Sub
                 End If
 
-                Endereço = oEndereço.ConsultarEndereçoPorCódigo(CStr(DataGridProcuraPed.Rows(row.Index).Cells("código").Value), CStr(1))
+                Endereço = oEndereço.ConsultarEndereçoPorCódigo(CStr(DataGridProcuraPed.Rows(row.Index).Cells("código").Value), "1")
                 If Endereço Is Nothing Then
                     MsgBox("Erro na leitura do endereço do cliente.", MsgBoxStyle.Critical)
                     xlWorkBook.Close(False)
