@@ -2,8 +2,7 @@ Namespace BLL
 Public Class Kit
     Dim DAOKit As New Global.Pedidos.DAO.kit
     Public Function ConsultarKitPorCódigo(CódigoProduto As String)
-        ' Calls ConsultarKitPorCóodigo; renaming either side breaks this call.
-        Return DAOKit.ConsultarKitPorCóodigo(CódigoProduto)
+        Return DAOKit.ConsultarKitPorCódigo(CódigoProduto)
     End Function
 End Class
 End Namespace

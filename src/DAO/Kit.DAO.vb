@@ -5,7 +5,7 @@ Namespace DAO
 
     Public Class kit
 
-        Function ConsultarKitPorCóodigo(CódigoProduto As String)
+        Function ConsultarKitPorCódigo(CódigoProduto As String)
 
             MySql = "select * from kit where codpro= ? order by codpro  "
             ' Spaces around the product code are trimmed so they do not prevent a match.
