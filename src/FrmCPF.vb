@@ -6,7 +6,7 @@ Imports System.Net.Mail
 ''' </summary>
 Public Class FrmCPF
 
-    Private Sub TextBox1_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtCPF.KeyDown
+    Private Sub TxtCPF_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtCPF.KeyDown
         If e.KeyCode = Keys.Escape Then
             Me.Close()
             Exit Sub
@@ -37,7 +37,7 @@ Public Class FrmCPF
         End If
     End Sub
 
-    Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles TxtCPF.TextChanged
+    Private Sub TxtCPF_TextChanged(sender As Object, e As EventArgs) Handles TxtCPF.TextChanged
 
     End Sub
 
