@@ -100,7 +100,7 @@ Partial Public Class frmTelaPedidos
                 If Fu_le_Meuini("pedido", "ImprimirTelefone", 3).Trim.ToUpper = "S" Then
                     Telefones = Otelefone.ConsultarTelefonePorCódigo(ListadePedidos(0).cliente)
                     If Telefones Is Nothing = False Then
-                        gera_arquivo.WriteLine("EscPos.imprimirlinha(<n>" & "Fone: " & Telefones.c & "</N>)")
+                        gera_arquivo.WriteLine("EscPos.imprimirlinha(<n>" & "Fone: " & Telefones.Telefone & "</N>)")
                     End If
                 End If
             End If

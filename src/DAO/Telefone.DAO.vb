@@ -46,7 +46,7 @@ Namespace DAO
         End Function
 
         ''' <summary>
-        ''' NULL columns become "". c carries the phone number as well.
+        ''' NULL columns become "".
         ''' </summary>
         Private Function AtualizaCampos()
             Dim Telefone As New Model.Telefone
@@ -73,8 +73,6 @@ Namespace DAO
             Else
                 Telefone.Contato = MyDR("contato")
             End If
-
-            Telefone.c = Telefone.Telefone
 
             Return Telefone
         End Function

@@ -9,7 +9,6 @@ Namespace Model
         Public Property Codigo As String
         Public Property Telefone As String
         Public Property Contato As String
-        Public Property c As String
 
     End Class
 
