@@ -4,7 +4,7 @@ Public Class FrmSelecionaFrete
         Me.Close()
     End Sub
 
-    Private Sub FrmSelecionaFretes_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FrmSelecionaFrete_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim objFrete As New Frete_Calcular.Frete
         ' When the ini key is "S" the calculation uses the "CepCerto" mode. Otherwise a non-blank
         ' CEP on CalcularFrete selects "Manual", and a blank one falls back to "Pedido". Val turns
