@@ -8,8 +8,8 @@ Public Class Clientes
     Public Function ConsultarClientePorCódigo(CódigoDoCliente As String) As Object
         Return DAOClientes.consultarClientePorCódigo(CódigoDoCliente)
     End Function
-    Public Function ConsultarClientePorNome(CódigoDoCliente As String) As Object
-        Return DAOClientes.consultarClientePorNome(CódigoDoCliente)
+    Public Function ConsultarClientePorNome(NomeDoCliente As String) As Object
+        Return DAOClientes.consultarClientePorNome(NomeDoCliente)
     End Function
     Public Function ConsultarClientePorCNPJ(cgc As String) As Object
         Return DAOClientes.consultarClientePorCNPJ(cgc)
