@@ -51,7 +51,7 @@ Public Class clientes
         Dim Cliente As Model.Clientes = New Model.Clientes
         Cliente.CodigoCliente = MyDR("codigocliente")
         Cliente.RazaoSocial = MyDR("razaosocial")
-        If IsDBNull((MyDR("alteração"))) Then
+        If IsDBNull(MyDR("alteração")) Then
 
             ' Null dates for alteração and cadastro are filled with the date at read time, not
             ' left empty.
@@ -61,54 +61,54 @@ Public Class clientes
             Cliente.Alteração = MyDR("alteração")
         End If
 
-        If IsDBNull((MyDR("cadastro"))) Then
+        If IsDBNull(MyDR("cadastro")) Then
             Cliente.Cadastro = Today
         Else
             Cliente.Cadastro = MyDR("cadastro")
         End If
-        If IsDBNull((MyDR("anotações"))) Then
+        If IsDBNull(MyDR("anotações")) Then
             Cliente.anotações = ""
         Else
             Cliente.anotações = MyDR("anotações")
         End If
-        If IsDBNull((MyDR("cgccpf"))) Then
+        If IsDBNull(MyDR("cgccpf")) Then
             Cliente.CgcCpf = ""
         Else
             Cliente.CgcCpf = MyDR("cgccpf")
         End If
 
-        If IsDBNull((MyDR("classificação"))) Then
+        If IsDBNull(MyDR("classificação")) Then
             ' Null text fields from here down default to a single space, while anotações and
             ' cgccpf default to "".
             Cliente.classificação = " "
         Else
             Cliente.classificação = MyDR("classificação")
         End If
-        If IsDBNull((MyDR("correspondência"))) Then
+        If IsDBNull(MyDR("correspondência")) Then
             Cliente.correspondência = " "
         Else
             Cliente.correspondência = MyDR("correspondência")
         End If
-        If IsDBNull((MyDR("email"))) Then
+        If IsDBNull(MyDR("email")) Then
             Cliente.Email = " "
         Else
             Cliente.Email = MyDR("email")
 
         End If
-        If IsDBNull((MyDR("emailNfe"))) Then
+        If IsDBNull(MyDR("emailNfe")) Then
             Cliente.emailNfe = " "
         Else
             Cliente.emailNfe = MyDR("emailNfe")
         End If
 
-        If IsDBNull((MyDR("ipisuspenso"))) Then
+        If IsDBNull(MyDR("ipisuspenso")) Then
             Cliente.ipisuspenso = False
         Else
             Cliente.ipisuspenso = MyDR("ipisuspenso")
         End If
 
 
-        If IsDBNull((MyDR("limitecredito"))) Then
+        If IsDBNull(MyDR("limitecredito")) Then
             Cliente.LimiteCredito = 0
         Else
             ' FormatNumber returns text rounded to two decimals in the current culture. For
@@ -117,14 +117,14 @@ Public Class clientes
         End If
 
 
-        If IsDBNull((MyDR("nascto"))) Then
+        If IsDBNull(MyDR("nascto")) Then
             Cliente.nascto = Nothing
         Else
-            Cliente.nascto = (MyDR("nascto"))
+            Cliente.nascto = MyDR("nascto")
         End If
 
 
-        If IsDBNull((MyDR("pessoa"))) Then
+        If IsDBNull(MyDR("pessoa")) Then
             ' A null pessoa is read as "F".
             Cliente.Pessoa = "F"
         Else
@@ -132,18 +132,18 @@ Public Class clientes
         End If
 
 
-        If IsDBNull((MyDR("profissão"))) Then
+        If IsDBNull(MyDR("profissão")) Then
             Cliente.profissão = 0
         Else
             Cliente.profissão = MyDR("profissão")
         End If
 
-        If IsDBNull((MyDR("Regiao"))) Then
+        If IsDBNull(MyDR("Regiao")) Then
             Cliente.Regiao = 0
         Else
             Cliente.Regiao = MyDR("regiao")
         End If
-        If IsDBNull((MyDR("Representante"))) Then
+        If IsDBNull(MyDR("Representante")) Then
             Cliente.Representante = 0
         Else
             ' Val reads only the leading numeric part. For example, "12A" gives 12 and "A12" gives
@@ -151,43 +151,43 @@ Public Class clientes
             Cliente.Representante = Val(MyDR("representante"))
         End If
 
-        If IsDBNull((MyDR("rg_inscr"))) Then
+        If IsDBNull(MyDR("rg_inscr")) Then
             Cliente.Rg_inscr = " "
         Else
             Cliente.Rg_inscr = MyDR("rg_inscr")
         End If
-        If IsDBNull((MyDR("seguimento"))) Then
+        If IsDBNull(MyDR("seguimento")) Then
             Cliente.seguimento = " "
         Else
             Cliente.seguimento = MyDR("seguimento")
         End If
-        If IsDBNull((MyDR("sexo"))) Then
+        If IsDBNull(MyDR("sexo")) Then
             Cliente.sexo = " "
         Else
             Cliente.sexo = MyDR("sexo")
         End If
-        If IsDBNull((MyDR("Situação"))) Then
+        If IsDBNull(MyDR("Situação")) Then
             Cliente.Situação = " "
         Else
             Cliente.Situação = MyDR("situação")
         End If
-        If IsDBNull((MyDR("sobrenome"))) Then
+        If IsDBNull(MyDR("sobrenome")) Then
             Cliente.Sobrenome = " "
         Else
             Cliente.Sobrenome = MyDR("sobrenome")
         End If
-        If IsDBNull((MyDR("suframa"))) Then
+        If IsDBNull(MyDR("suframa")) Then
             Cliente.suframa = " "
         Else
             Cliente.suframa = MyDR("suframa")
         End If
-        If IsDBNull((MyDR("ultcompra"))) Then
+        If IsDBNull(MyDR("ultcompra")) Then
             Cliente.UltCompra = Nothing
         Else
             Cliente.UltCompra = MyDR("ultcompra")
         End If
 
-        If IsDBNull((MyDR("bloquearFrete"))) Then
+        If IsDBNull(MyDR("bloquearFrete")) Then
             Cliente.BloquearFrete = False
         Else
             Cliente.BloquearFrete = MyDR("bloquearFrete")

@@ -46,58 +46,58 @@ Public Class Endereços
         Dim Cliente As Model.Endereços = New Model.Endereços
 
 
-        If IsDBNull((MyDR("bairro"))) Then
+        If IsDBNull(MyDR("bairro")) Then
             Cliente.Bairro = ""
         Else
             Cliente.Bairro = MyDR("bairro")
         End If
-        If IsDBNull((MyDR("cep"))) Then
+        If IsDBNull(MyDR("cep")) Then
             Cliente.CEP = ""
         Else
             Cliente.CEP = MyDR("cep")
         End If
-        If IsDBNull((MyDR("cidade"))) Then
+        If IsDBNull(MyDR("cidade")) Then
             Cliente.Cidade = ""
         Else
             Cliente.Cidade = MyDR("cidade")
         End If
 
-        If IsDBNull((MyDR("codcli"))) Then
+        If IsDBNull(MyDR("codcli")) Then
             Cliente.CodCli = ""
         Else
             Cliente.CodCli = MyDR("codcli")
         End If
-        If IsDBNull((MyDR("codigo"))) Then
+        If IsDBNull(MyDR("codigo")) Then
             Cliente.Codigo = ""
         Else
             Cliente.Codigo = MyDR("codigo")
         End If
-        If IsDBNull((MyDR("codmunicípio"))) Then
+        If IsDBNull(MyDR("codmunicípio")) Then
             Cliente.CodMunicípio = ""
         Else
             Cliente.CodMunicípio = MyDR("codmunicípio")
         End If
-        If IsDBNull((MyDR("complemento"))) Then
+        If IsDBNull(MyDR("complemento")) Then
             Cliente.Complemento = ""
         Else
             Cliente.Complemento = MyDR("complemento")
         End If
-        If IsDBNull((MyDR("descricao"))) Then
+        If IsDBNull(MyDR("descricao")) Then
             Cliente.Descricao = ""
         Else
             Cliente.Descricao = MyDR("descricao")
         End If
-        If IsDBNull((MyDR("estado"))) Then
+        If IsDBNull(MyDR("estado")) Then
             Cliente.Estado = ""
         Else
             Cliente.Estado = MyDR("estado")
         End If
-        If IsDBNull((MyDR("numero"))) Then
+        If IsDBNull(MyDR("numero")) Then
             Cliente.Numero = ""
         Else
             Cliente.Numero = MyDR("numero")
         End If
-        If IsDBNull((MyDR("rua"))) Then
+        If IsDBNull(MyDR("rua")) Then
             Cliente.Rua = ""
         Else
             Cliente.Rua = MyDR("rua")
