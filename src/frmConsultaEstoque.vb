@@ -40,7 +40,7 @@ Public Class FrmConsultaEstoque
                     ConnectionString2 = "Provider=SQLOLEDB.1;Persist Security Info=False;Connect Timeout=10; User ID=" & Listadeempresas(i).Usuario & ";Password=" & CripSenha(Listadeempresas(i).Senha) & ";Initial Catalog=" & Listadeempresas(i).NomeDoBanco & ";Data Source=" & Listadeempresas(i).Servidor & ""
                     ConexaoSQL = New OleDbConnection(ConnectionString2)
                     Try
-                        If ConexaoSQL.State = 0 Then
+                        If ConexaoSQL.State = ConnectionState.Closed Then
                             ConexaoSQL.Open()
                         End If
                         ' Stock is derived, not stored: e.g. 50 previous + 20 in - 15 out = 55.
