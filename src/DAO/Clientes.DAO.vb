@@ -1,5 +1,4 @@
 Imports System.Data.OleDb
-Imports Pedidos.DAO
 Imports Pedidos.Model
 
 Namespace DAO
