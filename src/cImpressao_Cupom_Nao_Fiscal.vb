@@ -553,7 +553,7 @@ Public Class cImpressao_Cupom_Nao_Fiscal
 
     End Sub
 
-    Private Sub End_Print2Via(ByVal sender As Object, ByVal byvale As PrintEventArgs)
+    Private Sub End_Print2Via(ByVal sender As Object, ByVal e As PrintEventArgs)
 
         Produto = ""
         Descrição = ""

@@ -307,7 +307,7 @@ Partial Public Class frmTelaPedidos
             objeto.Dispose()
         Next
     End Sub
-    Private Sub End_Print(ByVal sender As Object, ByVal byvale As PrintEventArgs)
+    Private Sub End_Print(ByVal sender As Object, ByVal e As PrintEventArgs)
 
     End Sub
 End Class
