@@ -88,7 +88,7 @@ Public Class cImpressao_Cupom_Nao_Fiscal
                 End If
             End If
         Catch ex As Exception
-            MsgBox("Erro Imprindo Cupom Pedido. " & (Err.Description))
+            MsgBox("Erro Imprindo Cupom Pedido. " & Err.Description)
         End Try
     End Sub
 
@@ -241,25 +241,25 @@ Public Class cImpressao_Cupom_Nao_Fiscal
                     sub1 = Mid(Descrição, 1, 42)
                     Dim sub2 As String
                     sub2 = Mid(Descrição, 43, 84)
-                    e.Graphics.DrawString(sub1.ToString, font, Brushes.Black, xPos - 95, PosicaoDaLinha, New StringFormat())
+                    e.Graphics.DrawString(sub1, font, Brushes.Black, xPos - 95, PosicaoDaLinha, New StringFormat())
                     PosicaoDaLinha = PosicaoDaLinha + 12
-                    e.Graphics.DrawString(sub2.ToString, font, Brushes.Black, xPos - 95, PosicaoDaLinha, New StringFormat())
+                    e.Graphics.DrawString(sub2, font, Brushes.Black, xPos - 95, PosicaoDaLinha, New StringFormat())
 
                 ElseIf tamanho >= 84 Then
                     Dim sub2 As String
                     sub2 = Mid(Descrição, 85, 126)
                     PosicaoDaLinha = PosicaoDaLinha + 12
-                    e.Graphics.DrawString(sub2.ToString, font, Brushes.Black, xPos - 95, PosicaoDaLinha, New StringFormat())
+                    e.Graphics.DrawString(sub2, font, Brushes.Black, xPos - 95, PosicaoDaLinha, New StringFormat())
 
                 Else
-                    e.Graphics.DrawString(Descrição.ToString, font, Brushes.Black, xPos - 95, PosicaoDaLinha, New StringFormat())
+                    e.Graphics.DrawString(Descrição, font, Brushes.Black, xPos - 95, PosicaoDaLinha, New StringFormat())
                 End If
-                e.Graphics.DrawString(Produto.ToString, font, Brushes.Black, xPos - 95, PosicaoDaLinha + 12, New StringFormat())
-                e.Graphics.DrawString(Qte.ToString, font, Brushes.Black, 163, CInt(PosicaoDaLinha + 12), RightFormat)
+                e.Graphics.DrawString(Produto, font, Brushes.Black, xPos - 95, PosicaoDaLinha + 12, New StringFormat())
+                e.Graphics.DrawString(Qte, font, Brushes.Black, 163, PosicaoDaLinha + 12, RightFormat)
                 ' Format uses the current culture, so 1234.5 prints as "1.234,50" under pt-BR and
                 ' as "1,234.50" under en-US.
-                e.Graphics.DrawString(Format(CDbl(Unitário), "###,##0.00"), font, Brushes.Black, 230, CInt(PosicaoDaLinha + 12), RightFormat)
-                e.Graphics.DrawString(Format(CDbl(Qte) * CDbl(Unitário), "###,##0.00").ToString, font, Brushes.Black, 283, CInt(PosicaoDaLinha + 12), RightFormat)
+                e.Graphics.DrawString(Format(CDbl(Unitário), "###,##0.00"), font, Brushes.Black, 230, PosicaoDaLinha + 12, RightFormat)
+                e.Graphics.DrawString(Format(CDbl(Qte) * CDbl(Unitário), "###,##0.00"), font, Brushes.Black, 283, PosicaoDaLinha + 12, RightFormat)
 
 
                 linesPerPage = linesPerPage + 2
@@ -285,9 +285,9 @@ Public Class cImpressao_Cupom_Nao_Fiscal
             e.Graphics.DrawString("Sub Total", New Font("Lucida Sans Unicode", 10, FontStyle.Regular), Brushes.Black, 5, PosicaoDaLinha + 13, New StringFormat())
             ' The subtotal is rebuilt as net plus discounts. With TCompra 18.50 and TDesconto 1.50
             ' it prints Sub Total 20.00, Desconto -1.50 and TOTAL 18.50.
-            e.Graphics.DrawString((Format(TCompra + TDesconto, "###,##0.00")), New Font("Lucida Sans Unicode", 9, FontStyle.Regular), Brushes.Black, 284, PosicaoDaLinha + 13, RightFormat)
+            e.Graphics.DrawString(Format(TCompra + TDesconto, "###,##0.00"), New Font("Lucida Sans Unicode", 9, FontStyle.Regular), Brushes.Black, 284, PosicaoDaLinha + 13, RightFormat)
             e.Graphics.DrawString("Desconto", New Font("Lucida Sans Unicode", 10, FontStyle.Regular), Brushes.Black, 5, PosicaoDaLinha + 28, New StringFormat())
-            e.Graphics.DrawString((Format(-TDesconto, "###,##0.00")), New Font("Lucida Sans Unicode", 9, FontStyle.Regular), Brushes.Black, 284, PosicaoDaLinha + 28, RightFormat)
+            e.Graphics.DrawString(Format(-TDesconto, "###,##0.00"), New Font("Lucida Sans Unicode", 9, FontStyle.Regular), Brushes.Black, 284, PosicaoDaLinha + 28, RightFormat)
             e.Graphics.DrawLine(p, xPos + 50, PosicaoDaLinha + 45, rightMargin + 93, PosicaoDaLinha + 45)
             PosicaoDaLinha = PosicaoDaLinha + 48
         Else
@@ -295,7 +295,7 @@ Public Class cImpressao_Cupom_Nao_Fiscal
         End If
 
         e.Graphics.DrawString("TOTAL", New Font("Lucida Sans Unicode", 11, FontStyle.Regular), Brushes.Black, 5, PosicaoDaLinha, New StringFormat())
-        e.Graphics.DrawString((Format(TCompra, "###,##0.00")), New Font("Lucida Sans Unicode", 11, FontStyle.Regular), Brushes.Black, 286, PosicaoDaLinha, RightFormat)
+        e.Graphics.DrawString(Format(TCompra, "###,##0.00"), New Font("Lucida Sans Unicode", 11, FontStyle.Regular), Brushes.Black, 286, PosicaoDaLinha, RightFormat)
         TCompra = 0
         e.Graphics.DrawString(TracosSeparadores, font, Brushes.Black, 144, PosicaoDaLinha + 33, centeredFormat)
         e.Graphics.DrawString("Cliente:", font, Brushes.Black, 5, PosicaoDaLinha + 42, New StringFormat())
@@ -379,7 +379,7 @@ Public Class cImpressao_Cupom_Nao_Fiscal
             End With
 
         Catch ex As Exception
-            MsgBox("Erro Imprimir Segunda Via. " & (Err.Description))
+            MsgBox("Erro Imprimir Segunda Via. " & Err.Description)
         End Try
 
     End Sub
@@ -488,11 +488,11 @@ Public Class cImpressao_Cupom_Nao_Fiscal
 
                 ' Here the description is always drawn on one line, without the 42-character
                 ' split.
-                e.Graphics.DrawString(Descrição.ToString, fonte, Brushes.Black, xPos - 95, PosicaoDaLinha, New StringFormat())
-                e.Graphics.DrawString(Produto.ToString, fonte, Brushes.Black, xPos - 95, PosicaoDaLinha + 12, New StringFormat())
-                e.Graphics.DrawString(Qte.ToString, fonte, Brushes.Black, 163, PosicaoDaLinha + 12, RightFormat)
+                e.Graphics.DrawString(Descrição, fonte, Brushes.Black, xPos - 95, PosicaoDaLinha, New StringFormat())
+                e.Graphics.DrawString(Produto, fonte, Brushes.Black, xPos - 95, PosicaoDaLinha + 12, New StringFormat())
+                e.Graphics.DrawString(Qte, fonte, Brushes.Black, 163, PosicaoDaLinha + 12, RightFormat)
                 e.Graphics.DrawString(Format(CDbl(Unitário), "###,##0.00"), fonte, Brushes.Black, 230, PosicaoDaLinha + 12, RightFormat)
-                e.Graphics.DrawString(Format(CDbl(Qte) * CDbl(Unitário), "###,##0.00").ToString, fonte, Brushes.Black, 283, PosicaoDaLinha + 12, RightFormat)
+                e.Graphics.DrawString(Format(CDbl(Qte) * CDbl(Unitário), "###,##0.00"), fonte, Brushes.Black, 283, PosicaoDaLinha + 12, RightFormat)
 
                 linesPerPage = linesPerPage + 2
                 PosicaoDaLinha = PosicaoDaLinha + 24
@@ -513,9 +513,9 @@ Public Class cImpressao_Cupom_Nao_Fiscal
         e.Graphics.DrawString(TracosSeparadores, fonte, Brushes.Black, 144, PosicaoDaLinha, centeredFormat)
         If TDesconto <> "0,00" Then
             e.Graphics.DrawString("Sub Total", New Font("Lucida Sans Unicode", 10, FontStyle.Regular), Brushes.Black, 5, PosicaoDaLinha + 13, New StringFormat())
-            e.Graphics.DrawString((Format(TCompra + TDesconto, "###,##0.00")), New Font("Lucida Sans Unicode", 9, FontStyle.Regular), Brushes.Black, 284, PosicaoDaLinha + 13, RightFormat)
+            e.Graphics.DrawString(Format(TCompra + TDesconto, "###,##0.00"), New Font("Lucida Sans Unicode", 9, FontStyle.Regular), Brushes.Black, 284, PosicaoDaLinha + 13, RightFormat)
             e.Graphics.DrawString("Desconto", New Font("Lucida Sans Unicode", 10, FontStyle.Regular), Brushes.Black, 5, PosicaoDaLinha + 28, New StringFormat())
-            e.Graphics.DrawString((Format(-TDesconto, "###,##0.00")), New Font("Lucida Sans Unicode", 9, FontStyle.Regular), Brushes.Black, 284, PosicaoDaLinha + 28, RightFormat)
+            e.Graphics.DrawString(Format(-TDesconto, "###,##0.00"), New Font("Lucida Sans Unicode", 9, FontStyle.Regular), Brushes.Black, 284, PosicaoDaLinha + 28, RightFormat)
             e.Graphics.DrawLine(p, xPos + 50, PosicaoDaLinha + 45, rightMargin + 93, PosicaoDaLinha + 45)
             PosicaoDaLinha = PosicaoDaLinha + 48
         Else
@@ -523,7 +523,7 @@ Public Class cImpressao_Cupom_Nao_Fiscal
         End If
 
         e.Graphics.DrawString("TOTAL", New Font("Lucida Sans Unicode", 11, FontStyle.Regular), Brushes.Black, 5, PosicaoDaLinha, New StringFormat())
-        e.Graphics.DrawString((Format(TCompra, "###,##0.00")), New Font("Lucida Sans Unicode", 11, FontStyle.Regular), Brushes.Black, 286, PosicaoDaLinha, RightFormat)
+        e.Graphics.DrawString(Format(TCompra, "###,##0.00"), New Font("Lucida Sans Unicode", 11, FontStyle.Regular), Brushes.Black, 286, PosicaoDaLinha, RightFormat)
         TCompra = 0
         e.Graphics.DrawString(TracosSeparadores, fonte, Brushes.Black, 144, PosicaoDaLinha + 23, centeredFormat)
         e.Graphics.DrawString("Cliente:", fonte, Brushes.Black, 5, PosicaoDaLinha + 32, New StringFormat())
