@@ -241,29 +241,29 @@ Partial Public Class frmTelaPedidos
                 ' to the totals.
                 If cboxOperacaoTB1.Text.ToUpper = "PRESENTE" Then
                     PosicaoDaLinha += 12
-                    e.Graphics.DrawString(Mid(Descrição, 1, 38).ToString, fontPegaPrecoGaram, Brushes.Black, leftMargin - 95, PosicaoDaLinha, New StringFormat)
+                    e.Graphics.DrawString(Mid(Descrição, 1, 38), fontPegaPrecoGaram, Brushes.Black, leftMargin - 95, PosicaoDaLinha, New StringFormat)
 
                     If Mid(Descrição, 39, 38).Trim <> "" Then
                         PosicaoDaLinha += 12
                         LinhaAtual += 1
-                        e.Graphics.DrawString(Mid(Descrição, 39, 38).ToString, fontPegaPrecoGaram, Brushes.Black, leftMargin - 95, PosicaoDaLinha, New StringFormat)
+                        e.Graphics.DrawString(Mid(Descrição, 39, 38), fontPegaPrecoGaram, Brushes.Black, leftMargin - 95, PosicaoDaLinha, New StringFormat)
                     End If
                 Else
                     PosicaoDaLinha += 12
-                    e.Graphics.DrawString(Mid(Descrição, 1, 38).ToString, fontPegaPrecoGaram, Brushes.Black, leftMargin - 95, PosicaoDaLinha, New StringFormat)
+                    e.Graphics.DrawString(Mid(Descrição, 1, 38), fontPegaPrecoGaram, Brushes.Black, leftMargin - 95, PosicaoDaLinha, New StringFormat)
                     If Mid(Descrição, 39, 38).Trim <> "" Then
                         PosicaoDaLinha += 12
                         LinhaAtual += 1
-                        e.Graphics.DrawString(Mid(Descrição, 39, 38).ToString, fontPegaPrecoGaram, Brushes.Black, leftMargin - 95, PosicaoDaLinha, New StringFormat)
+                        e.Graphics.DrawString(Mid(Descrição, 39, 38), fontPegaPrecoGaram, Brushes.Black, leftMargin - 95, PosicaoDaLinha, New StringFormat)
                     End If
                     ' With NaoimprimirValor set to S, prices are hidden, but quantity, total and
                     ' discount still accumulate.
                     If Fu_le_Meuini("pedido", "NaoimprimirValor", 3).Trim.ToUpper <> "S" Then
-                        e.Graphics.DrawString(VB6.Format(CDbl(Unitário), "###,##0.00"), fontPegaPrecoGaram, Brushes.Black, 140, PosicaoDaLinha, Direita)
-                        e.Graphics.DrawString(VB6.Format(CDbl(Desconto), "###,##0.00"), fontPegaPrecoGaram, Brushes.Black, 195, PosicaoDaLinha, Direita)
+                        e.Graphics.DrawString(VB6.Format(Unitário, "###,##0.00"), fontPegaPrecoGaram, Brushes.Black, 140, PosicaoDaLinha, Direita)
+                        e.Graphics.DrawString(VB6.Format(Desconto, "###,##0.00"), fontPegaPrecoGaram, Brushes.Black, 195, PosicaoDaLinha, Direita)
                         ' The printed value is quantity × unit price − discount, for example 3 ×
                         ' 10.00 − 2.00 = 28.00.
-                        e.Graphics.DrawString(VB6.Format(((Qte * Unitário) - Desconto), "###,##0.00").ToString, fontPegaPrecoGaram, Brushes.Black, 245, PosicaoDaLinha, Direita)
+                        e.Graphics.DrawString(VB6.Format(Qte * Unitário - Desconto, "###,##0.00"), fontPegaPrecoGaram, Brushes.Black, 245, PosicaoDaLinha, Direita)
                     End If
                     totalQte = totalQte + Qte
                     ' The running total comes from the row's total column, not from the printed
