@@ -110,7 +110,7 @@ Partial Public Class frmTelaPedidos
             End If
 
             'Colocar PEDIDO aqui para Imprimir
-            System.Threading.Thread.Sleep((2000)) 'Thread indo dormir por 2 seg.
+            System.Threading.Thread.Sleep(2000) 'Thread indo dormir por 2 seg.
             ListadePedidos = Opedidos.ConsultarPedidoItens(ws_PedidoConsulta)
             If ListadePedidos Is Nothing Then
                 MsgBox("Pedido Não Encontrado. " & Err.Description)
@@ -586,7 +586,7 @@ SaltaLeitura:
             Try
                 ' The file is named per machine and order, for example pedidos-CAIXA1-1234.pdf in
                 ' the application folder.
-                Dim caminho As String = (App_Path() & "\pedidos-" & Environment.MachineName & "-" & ws_PedidoConsulta & ".pdf")
+                Dim caminho As String = App_Path() & "\pedidos-" & Environment.MachineName & "-" & ws_PedidoConsulta & ".pdf"
 
                 rptPDF.Save(caminho)
                 ' The PDF opens in whatever program Windows has associated with .pdf files.
