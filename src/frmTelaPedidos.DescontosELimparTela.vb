@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Data.OleDb
 Imports BarcodeLib
 Imports Pedidos.CodigosUtilitarios
-Imports FreteCalcular.WSCalcularFrete
+Imports Frete_Calcular.WSCalcularFrete
 Imports Microsoft.VisualBasic.Compatibility
 
 Partial Public Class frmTelaPedidos

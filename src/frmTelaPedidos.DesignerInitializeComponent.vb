@@ -1,6 +1,6 @@
 Option Explicit On
 
-Imports FreteCalcular
+Imports Frete_Calcular
 Imports System.Data.SqlClient
 Imports Microsoft.Office.Interop
 Imports System.Drawing.Printing

@@ -8,7 +8,7 @@ Imports System.Drawing.Printing
 Imports System.IO.Ports
 Imports System.Math
 Imports Microsoft.Office.Interop
-Imports FreteCalcular
+Imports Frete_Calcular
 
 Partial Public Class frmTelaPedidos
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,5 @@
 Imports System.Data.OleDb
-Imports FreteCalcular
+Imports Frete_Calcular
 
 Imports System.Threading
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
