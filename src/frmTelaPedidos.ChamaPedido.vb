@@ -379,7 +379,7 @@ Partial Public Class frmTelaPedidos
         Dim Mensagem As String = ""
 
         If Val(txtPedNumTB1.Text) = 0 Then
-            MsgBox("Favor Informar o Pedido para Conferência.", 16)
+            MsgBox("Favor Informar o Pedido para Conferência.", MsgBoxStyle.Critical)
             Exit Sub
         End If
         ListadePedidos = Opedidos.ConsultarItensdoPedidolançamento(txtPedNumTB1.Text.Trim)

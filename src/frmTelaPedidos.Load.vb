@@ -9,7 +9,7 @@ Partial Public Class frmTelaPedidos
             Try
                 Conexao.Open()
             Catch ex As Exception
-                MsgBox("Erro durante a conexão ao banco de dados.", 16)
+                MsgBox("Erro durante a conexão ao banco de dados.", MsgBoxStyle.Critical)
             End Try
 
             ' This connection uses the global SQL credentials and server, not the fields of the
@@ -28,7 +28,7 @@ Partial Public Class frmTelaPedidos
             Try
                 Conexao.Open()
             Catch ex As Exception
-                MsgBox("Erro durante a conexão ao banco de dados.", 16)
+                MsgBox("Erro durante a conexão ao banco de dados.", MsgBoxStyle.Critical)
             End Try
             ' The log database is opened and closed at once, only to confirm that it can be
             ' opened. An error here is not caught.
@@ -84,10 +84,10 @@ Partial Public Class frmTelaPedidos
         ' First falls back to company 1. If that is also missing, End stops the process at once,
         ' without FormClosing.
         If Me.EMpresas Is Nothing Then
-            MsgBox("Empresa " & CódigoDaEmpresa & " não localizada, configurando empresa padrão(1).", 16)
+            MsgBox("Empresa " & CódigoDaEmpresa & " não localizada, configurando empresa padrão(1).", MsgBoxStyle.Critical)
             Me.EMpresas = Me.OEmpresas.ConsultarEmpresaPorCódigo(1)
             If Me.EMpresas Is Nothing Then
-                MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", 16)
+                MsgBox("Empresa " & CódigoDaEmpresa & " não localizada.", MsgBoxStyle.Critical)
                 End
             End If
 

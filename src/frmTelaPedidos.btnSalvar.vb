@@ -69,7 +69,7 @@ Partial Public Class frmTelaPedidos
     Private Sub btnSalvar_Click(sender As Object, e As EventArgs) Handles btnSalvar.Click
 
         If DataGridviewPedido1.Rows.Count = 0 Then
-            MsgBox("Favor Inserir Itens do Pedido.", 16)
+            MsgBox("Favor Inserir Itens do Pedido.", MsgBoxStyle.Critical)
             Exit Sub
         End If
         ' Conferência is handled before the operation and seller checks, so those checks never
@@ -80,13 +80,13 @@ Partial Public Class frmTelaPedidos
         End If
 
         If Me.cboxOperacaoTB1.Text = "" Then
-            MsgBox("Favor Selecionar Operação.", 16)
+            MsgBox("Favor Selecionar Operação.", MsgBoxStyle.Critical)
             Me.cboxOperacaoTB1.Focus()
             Exit Sub
         End If
 
         If Me.cboxVendedorTB1.Text = "" Then
-            MsgBox("Favor Selecionar Vendedor.", 16)
+            MsgBox("Favor Selecionar Vendedor.", MsgBoxStyle.Critical)
             Me.cboxVendedorTB1.Focus()
             Exit Sub
         End If
@@ -94,13 +94,13 @@ Partial Public Class frmTelaPedidos
         If UCase(Trim(Fu_le_Meuini("Pedido", "Alertas", 3))) = "S" Then
 
             If Me.ComboTipoPedido.Text = "" Then
-                MsgBox("Verificar Tipo de Pedido.", 16)
+                MsgBox("Verificar Tipo de Pedido.", MsgBoxStyle.Critical)
                 Me.ComboTipoPedido.Focus()
                 Exit Sub
             End If
 
             If Me.ComboStatus1.Text = "" Then
-                MsgBox("Verificar Status do Pedido", 16)
+                MsgBox("Verificar Status do Pedido", MsgBoxStyle.Critical)
                 Me.ComboStatus1.Focus()
                 Exit Sub
             End If
@@ -118,12 +118,12 @@ Partial Public Class frmTelaPedidos
 
         ' The order number may have at most 10 characters and the volumes field at most 5.
         If Me.txtPedNumTB1.Text.Length > 10 Then
-            MsgBox("Atenção! Verificar Tamanho do Número do Pedido.", 16)
+            MsgBox("Atenção! Verificar Tamanho do Número do Pedido.", MsgBoxStyle.Critical)
             Me.txtPedNumTB1.Focus()
             Exit Sub
         End If
         If Me.TxtVolumes.Text.Length > 5 Then
-            MsgBox("Atenção! Verificar Número do Volume.", 16)
+            MsgBox("Atenção! Verificar Número do Volume.", MsgBoxStyle.Critical)
             Me.TxtVolumes.Focus()
             Exit Sub
         End If
@@ -139,7 +139,7 @@ Partial Public Class frmTelaPedidos
                 ' differs from the user's, ignoring case.
                 If Vendedor.Nome.ToString.ToUpper <> NomeDoUsuário.ToUpper Then
                     If VerificarUsuarioXPedido() = False Then
-                        MsgBox("Atenção! Operação não permitida, vendedor diferente do usuário.", 16)
+                        MsgBox("Atenção! Operação não permitida, vendedor diferente do usuário.", MsgBoxStyle.Critical)
                         Exit Sub
                     End If
                 End If
@@ -203,7 +203,7 @@ Partial Public Class frmTelaPedidos
                 ' For a sale on an existing number, an unknown number is cleared and saving is
                 ' stopped.
                 If ListadePedidos Is Nothing Then
-                    MsgBox("Número do pedido não encontrado.", 16)
+                    MsgBox("Número do pedido não encontrado.", MsgBoxStyle.Critical)
                     Me.txtPedNumTB1.Text = ""
                     Me.btnSalvar.Enabled = True
                     Exit Sub
@@ -308,7 +308,7 @@ Partial Public Class frmTelaPedidos
     Private Sub GravarPedidoTroca(ByVal XOperação As String, ByVal NumPedido As String, ByVal TotalDoPedido As Decimal)
 
         If Trim(NumPedido) = "" Then
-            MsgBox("Favor Informar o Pedido para Troca.", 16)
+            MsgBox("Favor Informar o Pedido para Troca.", MsgBoxStyle.Critical)
             Exit Sub
         End If
 
@@ -320,7 +320,7 @@ Partial Public Class frmTelaPedidos
 
         ListadePedidos = Opedidos.ConsultarPedidoItens(NumPedido)
         If ListadePedidos Is Nothing Then
-            MsgBox("Pedido Não Encontrado.", 0)
+            MsgBox("Pedido Não Encontrado.", MsgBoxStyle.OkOnly)
         Else
             For i = 0 To ListadePedidos.Count - 1
                 ' Any value under 0.99 counts here, including zero and negative lines.
@@ -333,7 +333,7 @@ Partial Public Class frmTelaPedidos
             ' Example: a first item of 100.00 and a discount line of -10.00 allow a total of at
             ' most 90.00.
             If TotalDoPedido > ListadePedidos(0).valor + vDesconto Then
-                MsgBox("Atenção! Valor do Pedido Atual: " & VB6.Format(TotalDoPedido, "") & ", Não Pode Ser Maior Que Pedido Anterior: " & VB6.Format(ListadePedidos(0).valor, "0.00") & ", Operação Cancelada.", 64)
+                MsgBox("Atenção! Valor do Pedido Atual: " & VB6.Format(TotalDoPedido, "") & ", Não Pode Ser Maior Que Pedido Anterior: " & VB6.Format(ListadePedidos(0).valor, "0.00") & ", Operação Cancelada.", MsgBoxStyle.Information)
                 Exit Sub
             End If
             ' Both flags stay "S" and UltimoPedido1 holds the exchanged number while stock is
