@@ -286,7 +286,7 @@ Partial Public Class frmTelaPedidos
 
     Private Sub TxtPesoBruto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtPesoBruto.KeyPress
         ' Code 46 is the period; decimal values must be typed with a comma.
-        If CShort(Asc(e.KeyChar)) = 46 Then
+        If Asc(e.KeyChar) = 46 Then
             MsgBox("Atenção! Caractere não Permitido, utilizar virgula.", MsgBoxStyle.Information)
             e.Handled = True
         End If

@@ -73,7 +73,7 @@ Partial Public Class frmTelaPedidos
                 Desconto1 = VB6.Format(CDbl(txtDescValorTB1.Text), "###,##0.00")
                 ' The discount line carries the negated value so it subtracts from the order
                 ' total.
-                SubTotal1 = CStr(-Desconto1)
+                SubTotal1 = -Desconto1
 
 
             End If
@@ -89,7 +89,7 @@ Partial Public Class frmTelaPedidos
             If CDbl(txtDescPercentualTB1.Text) <= CDbl(PorcentagemMaximoDescontoINI) Then
 
                 Desconto1 = VB6.Format(CDbl(txtDescValorTB1.Text), "###,##0.00")
-                SubTotal1 = CStr(-Desconto1)
+                SubTotal1 = -Desconto1
 
                 DescricaoProduto1 = "DESCONTO " & FormatNumber(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
 
@@ -107,7 +107,7 @@ Partial Public Class frmTelaPedidos
                     Exit Sub
                 Else
                     Desconto1 = VB6.Format(CDbl(txtDescValorTB1.Text), "###,##0.00")
-                    SubTotal1 = CStr(-Desconto1)
+                    SubTotal1 = -Desconto1
                     DescricaoProduto1 = "DESCONTO " & FormatNumber(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
                     ws_erro = 0
                     Exit Sub
@@ -122,7 +122,7 @@ Partial Public Class frmTelaPedidos
 
         If CDbl(txtDescPercentualTB1.Text) <= CDbl(PorcentagemMaximoDescontoINI) Then
 
-            SubTotal1 = CStr(-Desconto1)
+            SubTotal1 = -Desconto1
 
             DescricaoProduto1 = "DESCONTO " & FormatNumber(CDbl(txtDescPercentualTB1.Text), 2) & " % SOBRE R$ " & lblTotalPedido.Text & ""
 

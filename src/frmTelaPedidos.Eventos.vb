@@ -65,7 +65,7 @@ Partial Public Class frmTelaPedidos
     ''' to the save button.
     ''' </summary>
     Private Sub cboxRepresentante_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboxRepresentante.KeyPress
-        If e.KeyChar <> Chr(13) Then Exit Sub
+        If e.KeyChar <> ControlChars.Cr Then Exit Sub
         If ComissaoNoPedidoINI.Trim.ToUpper = "S" Then
             txtComissaoRepresentante.Select()
         Else
