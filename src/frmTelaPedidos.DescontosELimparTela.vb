@@ -311,7 +311,7 @@ Partial Public Class frmTelaPedidos
         Agrupamento = False
         PedidoAgrupadoInicial = ""
         txtPedCliTB1.Enabled = True
-        LIstaDePedidosSelecionados.Clear()
+        ListaDePedidosSelecionados.Clear()
 
         CheckImpresso.Checked = False
 

@@ -331,9 +331,9 @@ Partial Public Class frmTelaPedidos
         MySql = MySql & "?," & Val(cboxTransporteTB1.SelectedValue) & "," & Val(cboxCondPagtoTB1.SelectedValue) & ","
         HeaderParams.Add(MyNomeCliente)
 
-        If LIstaDePedidosSelecionados.Count > 0 Then 'add obs com os pedidos qe foram agrupados
+        If ListaDePedidosSelecionados.Count > 0 Then 'add obs com os pedidos qe foram agrupados
             Dim str As String
-            For Each str In LIstaDePedidosSelecionados
+            For Each str In ListaDePedidosSelecionados
                 strPedidosAgrupados = strPedidosAgrupados & str & ","
             Next str
             txtObsTB1.Text = txtObsTB1.Text & " pedidos agrupados: " & strPedidosAgrupados

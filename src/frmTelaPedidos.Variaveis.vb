@@ -115,7 +115,7 @@ Partial Public Class frmTelaPedidos
     ''' <summary>
     ''' Starts empty and holds the selected orders as strings.
     ''' </summary>
-    Dim LIstaDePedidosSelecionados As New List(Of String)
+    Dim ListaDePedidosSelecionados As New List(Of String)
 #End Region
 
     ''' <summary>
