@@ -2,7 +2,7 @@ Public Class FrmAgrupar
 
     Private oListaDePedidos As New Pedidos.BLL.Pedidos
     Private ListaPedidos As New List(Of Pedidos.Model.Pedidos)
-    Private LIstaDePedidosSelecionados As New List(Of String)
+    Private ListaDePedidosSelecionados As New List(Of String)
     Dim codcli As String
 
     Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
@@ -123,7 +123,7 @@ Public Class FrmAgrupar
         For Each item As String In ListaDePedidos.Items
             ' Builds a log text with a trailing comma, e.g. "10,11,".
             Pedidos &= item & ","
-            LIstaDePedidosSelecionados.Add(item)
+            ListaDePedidosSelecionados.Add(item)
         Next
         MeuLog.log(String.Format(Now & " - agrupando pedidos: " & Pedidos),
                   App_Path() & "LogPedidos.dat")
@@ -134,13 +134,13 @@ Public Class FrmAgrupar
         Dim cagruparpedidos As New cProcessaPedidosSelecionados
         Dim NovoPedido As String 'guarda o novo pedido para recuperar o cliente
 
-        NovoPedido = cagruparpedidos.AgrupaPedido(LIstaDePedidosSelecionados)
+        NovoPedido = cagruparpedidos.AgrupaPedido(ListaDePedidosSelecionados)
 
         ' The count is read before the list is cleared below.
         MsgBox("Operação concluída, foram agrupados " & ListaDePedidos.Items.Count & " pedidos. Pedido atualizado: " & NovoPedido, MsgBoxStyle.Information)
 
         ' Cleared so the next merge does not resend these orders.
-        LIstaDePedidosSelecionados.Clear()
+        ListaDePedidosSelecionados.Clear()
         ListaDePedidos.Items.Clear()
 
         'foi o pedido original recuperado ou o novo criado
