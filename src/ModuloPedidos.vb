@@ -168,7 +168,7 @@ Module ModuloPedidos
     'Impressão de cupom e pedido
     Public PosicaoDaLinha As Integer
     Public paginaAtual As Integer
-    Public xXx As String
+    Public RefazerConsultaDoCupom As String
     Public Produto As String
     Public Referencia As Object
     Public Descrição As String

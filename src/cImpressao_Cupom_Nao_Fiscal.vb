@@ -61,7 +61,7 @@ Public Class cImpressao_Cupom_Nao_Fiscal
                             With tela
                                 ' This makes ImprimeCupom_PrintPage rerun the item query before
                                 ' drawing.
-                                xXx = 1
+                                RefazerConsultaDoCupom = 1
                                 .WindowState = FormWindowState.Maximized
                                 .PrintPreviewControl.Zoom = 1
                                 .Text = "Compras"
@@ -75,7 +75,7 @@ Public Class cImpressao_Cupom_Nao_Fiscal
                         tela.Document = CupomPedido
 
                         With tela
-                            xXx = 1
+                            RefazerConsultaDoCupom = 1
                             .WindowState = FormWindowState.Maximized
                             .PrintPreviewControl.Zoom = 1
                             .Text = "Compras"
@@ -116,10 +116,10 @@ Public Class cImpressao_Cupom_Nao_Fiscal
     Public Sub ImprimeCupom_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
 
         'Código para dois pedidos no mesmo cupom
-        If xXx = "1" Then
-            ' When xXx is "1" (set just before a direct Print), the page handler closes the
-            ' connection BeginPrint opened, opens a fresh one and reruns the item query itself. It
-            ' then sets xXx back to "0" so this happens only once per print.
+        If RefazerConsultaDoCupom = "1" Then
+            ' When RefazerConsultaDoCupom is "1" (set just before a direct Print), the page handler
+            ' closes the connection BeginPrint opened, opens a fresh one and reruns the item query
+            ' itself. It then sets RefazerConsultaDoCupom back to "0" so this happens only once per print.
             If Conexao.State = ConnectionState.Open Then Conexao.Close()
             Conexao = New OleDb.OleDbConnection(ConnectionString)
             If Conexao.State = ConnectionState.Closed Then
@@ -135,7 +135,7 @@ Public Class cImpressao_Cupom_Nao_Fiscal
             MyDR = cmd.ExecuteReader
 
             paginaAtual = 1
-            xXx = "0"
+            RefazerConsultaDoCupom = "0"
         End If
         'FIM
 
